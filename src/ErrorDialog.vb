@@ -1,0 +1,23 @@
+Partial Public Class ErrorDialog
+
+    Public Sub New()
+        InitializeComponent()
+        ' Handlers are attached here, so adding a Handles clause to them would make each click run
+        ' twice.
+        AddHandler cmdCancel.Click, AddressOf cmdCancel_Click
+        AddHandler cmdRetry.Click, AddressOf cmdRetry_Click
+        AddHandler lblHelp.LinkClicked, AddressOf lblHelp_LinkClicked
+    End Sub
+
+    Private Sub ErrorDialog_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Me.Width = 402
+        Me.Height = 198
+        ' Captions come from the language table by index and replace the designer texts, so edit
+        ' the table rather than the designer.
+        Me.Text = PodTools.PodSyncHelper.lngBaseDir(27)
+        lblInfo1.Text = PodTools.PodSyncHelper.lngBaseDir(29)
+        lblInfo2.Text = PodTools.PodSyncHelper.lngBaseDir(165)
+        cmdCancel.Text = PodTools.PodSyncHelper.lngBaseDir(35)
+        cmdRetry.Text = PodTools.PodSyncHelper.lngBaseDir(36)
+    End Sub
+End Class

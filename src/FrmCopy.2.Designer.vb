@@ -1,0 +1,4 @@
+Partial Class FrmCopy
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,175 @@
+Imports System.IO
+
+Partial Public Class frmStart
+    Inherits Form
+
+    Private Sub HandleStartup(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim bResult As Boolean
+
+        ' Re-entry guard: nothing runs while the app is closing or another startup is busy.
+        bResult = PodTools.PodSyncHelper.g_bAppClosing
+        If bResult = True Then Exit Sub
+        bResult = PodTools.PodSyncHelper.g_bStartupBusy
+        If bResult = True Then Exit Sub
+
+        Try
+            bResult = CBool(AskQuestion(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(4220), StringTable.StringLookup.GetString(39914), False))
+
+            If bResult = True Then
+                ' The update timer stays off from here until the checks below finish.
+                UpdateTimer.Enabled = False
+                ' The attach/detach dialog opens only when a destination GUID is set and differs
+                ' from the string-table value 40302. Both sides are evaluated because And does not
+                ' short-circuit.
+                bResult = PodTools.PodSyncHelper.g_iTunesPlaylist_DestinationGUID <> "" And PodTools.PodSyncHelper.g_iTunesPlaylist_DestinationGUID <> StringTable.StringLookup.GetString(40302)
+                If bResult = True Then
+                    Dim frmAttach As New frmAttachDetach
+                    SetOwnerForm(frmAttach, Me)
+                    frmAttach.StartPosition = FormStartPosition.CenterParent
+                    frmAttach.ShowDialog()
+                    ' Pumps pending window messages 1000 times after the dialog closes, so the
+                    ' screen can catch up before the library load.
+                    For i As Long = 1 To 1000
+                        Application.DoEvents()
+                    Next
+                End If
+
+                LoadIPodsAndLibrary()
+                ' Cleared after loading, so the dialog does not open again on a later call unless
+                ' the GUID is set again.
+                PodTools.PodSyncHelper.g_iTunesPlaylist_DestinationGUID = ""
+
+                ' Any failure while building the track count, such as no player or no playlists,
+                ' is swallowed so the support checks below still run.
+                Try
+                    bResult = olvSongs.Items.Count > 0
+                    If bResult = True Then
+                        sBarSongs2.Text = CStr(CType(PodTools.PodSyncHelper.g_aStringsLanguage, Object())(42) & StringTable.StringLookup.GetString(24794) & CType(PodTools.PodSyncHelper.g_oPod, PodLib.IPod).Playlists(0).TrackCount)
+                        olvSongs.SelectedIndex = 1
+                    End If
+                Catch ex As Exception
+                End Try
+
+                bResult = IsMobileDeviceSupported()
+                If bResult = True Then
+                Else
+                    bResult = Not IsItunesInstalled() And Not _errorShown
+                    If bResult = True Then
+                        ' _errorShown limits this form to at most one of the two problem
+                        ' explanations.
+                        _errorShown = True
+                        ShowNotice(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(4220), StringTable.StringLookup.GetString(39914), False)
+                        bResult = CBool(AskQuestion(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(1002), StringTable.StringLookup.GetString(39936), True))
+                        If bResult = True Then
+                            Dim msgInfo As New MyMsgBox
+                            msgInfo.StartPosition = FormStartPosition.CenterParent
+                            msgInfo.lblInfo.Text = CStr(CType(PodTools.PodSyncHelper.g_aStringsLanguage, Object())(253))
+                            ' Reset before the dialog opens. Only the dialog setting it back to
+                            ' True makes the notice below show again.
+                            PodTools.PodSyncHelper.g_bContinueSetup = False
+                            msgInfo.ShowDialog()
+                            bResult = PodTools.PodSyncHelper.g_bContinueSetup
+                            If bResult = True Then ShowNotice(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(1002), StringTable.StringLookup.GetString(39936), False)
+                        End If
+                    Else
+                        ' Reached only when the media player is installed. Device support is
+                        ' already known to be false here, so in effect only _errorShown decides.
+                        bResult = Not IsMobileDeviceSupported() And Not _errorShown
+                        If bResult = True Then
+                            _errorShown = True
+                            ShowNotice(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(4220), StringTable.StringLookup.GetString(39914), False)
+                            bResult = CBool(AskQuestion(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(1002), StringTable.StringLookup.GetString(47336), True))
+                            If bResult = True Then
+                                Dim msgDevice As New MyMsgBox
+                                msgDevice.StartPosition = FormStartPosition.CenterParent
+                                msgDevice.lblInfo.Text = CStr(CType(PodTools.PodSyncHelper.g_aStringsLanguage, Object())(254))
+                                PodTools.PodSyncHelper.g_bContinueSetup = False
+                                msgDevice.ShowDialog()
+                                bResult = PodTools.PodSyncHelper.g_bContinueSetup
+                                If bResult = True Then ShowNotice(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(1002), StringTable.StringLookup.GetString(47336), False)
+                            End If
+                        End If
+                    End If
+                End If
+
+                ShowNotice(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(4220), StringTable.StringLookup.GetString(39914), False)
+                UpdateTimer.Enabled = True
+            End If
+        Catch ex As Exception
+        End Try
+
+        ' The web timer is started only on the first call. That happens even if the user declined
+        ' or a step threw.
+        If Not _isDirty Then
+            _isDirty = True
+            TmrWeb.Enabled = True
+        End If
+
+    End Sub
+
+    ''' <summary>
+    ''' Tries four locations in order and returns True on the first file found. Returns False only
+    ''' when none exist.
+    ''' </summary>
+    Private Function IsItunesInstalled() As Boolean
+        Dim bFound As Boolean
+
+        bFound = File.Exists(Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles) & StringTable.StringLookup.GetString(47412))
+        If bFound = True Then Return True
+
+        bFound = File.Exists(Environment.GetFolderPath(Environment.SpecialFolder.Programs) & StringTable.StringLookup.GetString(47412))
+        If bFound = True Then Return True
+
+        bFound = File.Exists(StringTable.StringLookup.GetString(47452))
+        If bFound = True Then Return True
+
+        bFound = File.Exists(StringTable.StringLookup.GetString(47524))
+        If bFound = True Then Return True
+
+        Return False
+    End Function
+
+    Private Function IsMobileDeviceSupported() As Boolean
+        Dim bSupported As Boolean
+
+        bSupported = PodLib.PodLib.MobileDeviceDLLSupported()
+        If bSupported = False Then Return False
+
+        Return True
+
+    End Function
+
+    Private Sub OnNoticeClick(ByVal sender As Object, ByVal e As System.EventArgs)
+        ShowNotice(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(4220), StringTable.StringLookup.GetString(39914), True)
+    End Sub
+
+    Private Sub OnBackgroundWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+
+    End Sub
+
+    Private Sub OnIdleTick(ByVal sender As Object, ByVal e As System.EventArgs)
+
+    End Sub
+
+    Private Sub OnClearSearchMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        ButClearSearch.Image = GetHostInfoPrimary()
+    End Sub
+
+    Private Sub OnClearSearchClick2(ByVal sender As Object, ByVal e As System.EventArgs)
+        ButClearSearch.Image = GetHostInfoSecondary()
+    End Sub
+
+    Private Sub OnClearSearchHover(ByVal sender As Object, ByVal e As System.EventArgs)
+        ButClearSearch.Image = GetClearSearchHoverImage()
+    End Sub
+
+    Private Sub OnSearchClearMouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        txtSearch.Text = ""
+        ButClearSearch.Image = GetHostInfoSecondary()
+    End Sub
+
+    Private Sub OnStatusRefresh(ByVal sender As Object, ByVal e As System.EventArgs)
+
+    End Sub
+
+End Class
