@@ -54,10 +54,10 @@ Partial Public Class FrmCopy
             ' The flag is set before the image loads, so a failed Load still blocks later attempts
             ' while the catch clears the path.
             _coverFetched = True
-            Debug.Print(StringTable.StringLookup.FgQ39SDDsi(25222) & _coverPicturePath)
+            Debug.Print(StringTable.StringLookup.GetString(25222) & _coverPicturePath)
             Picture1.Image = Nothing
             Picture1.Load(audioSoundRecorder1.GetCdCoverPictureFile(e.nCdDriveIndex, e.nSize))
-            Debug.Print(StringTable.StringLookup.FgQ39SDDsi(25284))
+            Debug.Print(StringTable.StringLookup.GetString(25284))
         Catch ex As Exception
             _coverPicturePath = ""
         End Try

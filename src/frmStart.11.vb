@@ -46,10 +46,6 @@ Partial Public Class frmStart
 
     End Sub
 
-    Private Sub OnNoopClick(ByVal sender As Object, ByVal e As System.EventArgs)
-
-    End Sub
-
     Private Sub OnFolderTreeAfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs)
 
     End Sub

@@ -35,14 +35,14 @@ Partial Public Class frmStart
 	Private Sub PatchDriveDatabase(ByVal drive As System.IO.DriveInfo)
 
 		If PodSyncHelper.DebugMode Then
-			DebugLogger.LogUnhandledException(iniString(45690))
+			DebugLogger.LogUnhandledException(StringTable.StringLookup.GetString(45690))
 		End If
 
 		Try
 			Dim fs As FileStream = Nothing
 			Dim iTunesDb As String = CStr(Get_IPod_FullPath(drive))
 
-			fs = New FileStream(iTunesDb & iniString(45754), FileMode.Open, FileAccess.ReadWrite)
+			fs = New FileStream(iTunesDb & StringTable.StringLookup.GetString(45754), FileMode.Open, FileAccess.ReadWrite)
 
 			' The reader is opened with leaveOpen True, so closing it keeps fs open for the
 			' write-back below.
@@ -71,7 +71,7 @@ Partial Public Class frmStart
 				bw.Close()
 
 				If PodSyncHelper.DebugMode Then
-					DebugLogger.LogUnhandledException(iniString(45820))
+					DebugLogger.LogUnhandledException(StringTable.StringLookup.GetString(45820))
 				End If
 			End If
 
@@ -82,7 +82,7 @@ Partial Public Class frmStart
 		End Try
 
 		If PodSyncHelper.DebugMode Then
-			DebugLogger.LogUnhandledException(iniString(45852))
+			DebugLogger.LogUnhandledException(StringTable.StringLookup.GetString(45852))
 		End If
 
 	End Sub
@@ -98,7 +98,7 @@ Partial Public Class frmStart
 		cboPlaylists.Items.Clear()
 		' The master playlist is left out of the names. This first entry stands for it in
 		' OnPlaylistSelected.
-		cboPlaylists.Items.Add(iniString(44940))
+		cboPlaylists.Items.Add(StringTable.StringLookup.GetString(44940))
 
 		For Each playlist As Playlist In CType(PodSyncHelper.CurrentDevice, IPod).Playlists
 			If playlist.IsMaster = False Then
@@ -106,12 +106,12 @@ Partial Public Class frmStart
 			End If
 		Next
 
-		cboPlaylists.SelectedItem = iniString(44940)
+		cboPlaylists.SelectedItem = StringTable.StringLookup.GetString(44940)
 
 		Dim masterPlaylist As Playlist
 		masterPlaylist = CType(PodSyncHelper.CurrentDevice, IPod).Playlists(0)
 
-		sBarSongs2.Text = iniString(45914) & masterPlaylist.TrackCount
+		sBarSongs2.Text = StringTable.StringLookup.GetString(45914) & masterPlaylist.TrackCount
 		UpdateMenuState()
 
 	End Sub
@@ -124,7 +124,7 @@ Partial Public Class frmStart
 			' entry 0.
 			If PodSyncHelper.IsLimitedMode Then
 11:				If cboPlaylists.SelectedIndex > 2 Then
-12:					MsgBox(iniString(45932))
+12:					MsgBox(StringTable.StringLookup.GetString(45932))
 13:					cboPlaylists.SelectedIndex = 0
 					Exit Sub
 				End If
@@ -139,7 +139,7 @@ Partial Public Class frmStart
 50:			Dim lstPlaylists As Playlist = Nothing
 
 60:			Try
-70:				If CStr(cboPlaylists.SelectedItem) = iniString(44940) Then
+70:				If CStr(cboPlaylists.SelectedItem) = StringTable.StringLookup.GetString(44940) Then
 
 80:					For Each playlist As Playlist In CType(PodSyncHelper.CurrentDevice, IPod).Playlists
 
@@ -153,7 +153,7 @@ Partial Public Class frmStart
 150:					lstPlaylists = CType(PodSyncHelper.CurrentDevice, IPod).Playlists.GetPlaylistByName(CStr(cboPlaylists.SelectedItem))
 160:				End If
 170:			Catch ex As Exception
-180:				MsgBox(iniString(46046))
+180:				MsgBox(StringTable.StringLookup.GetString(46046))
 190:				Exit Sub
 200:			End Try
 
@@ -161,10 +161,10 @@ Partial Public Class frmStart
 220:			Application.DoEvents()
 230:			Debug.WriteLine(Now.ToString())
 240:			If lstPlaylists.TrackCount > 1000 Then
-250:				SetAreaText(iniString(988), iniString(4220), iniString(4236), dBool(False))
+250:				SetAreaText(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(4220), StringTable.StringLookup.GetString(4236), dBool(False))
 260:				Argghhh(50)
 270:				Application.DoEvents()
-280:				SetAreaText(iniString(988), iniString(4220), iniString(4236), dBool(False))
+280:				SetAreaText(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(4220), StringTable.StringLookup.GetString(4236), dBool(False))
 290:				Transcoding(GetPrimaryWorker())
 300:				Application.DoEvents()
 310:				Argghhh(100)
@@ -182,18 +182,18 @@ Partial Public Class frmStart
 390:			Debug.WriteLine(Now.ToString())
 
 400:			Try
-410:				Console.WriteLine(iniString(46100))
-420:				SetAreaText(iniString(988), iniString(4220), iniString(4236), dBool(True))
+410:				Console.WriteLine(StringTable.StringLookup.GetString(46100))
+420:				SetAreaText(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(4220), StringTable.StringLookup.GetString(4236), dBool(True))
 430:				StopTranscoding(GetPrimaryWorker())
 440:			Catch ex As Exception
 450:			End Try
 
-460:			sBarSongs2.Text = iniString(45914) & lstPlaylists.TrackCount
+460:			sBarSongs2.Text = StringTable.StringLookup.GetString(45914) & lstPlaylists.TrackCount
 470:		Catch ex As Exception
 			If PodSyncHelper.DebugMode Then
 				' Erl() returns the last numeric line label reached before the error, which is why
 				' the body of this method carries labels 40 to 480.
-				DebugLogger.LogUnhandledException(iniString(46148) & Erl())
+				DebugLogger.LogUnhandledException(StringTable.StringLookup.GetString(46148) & Erl())
 			End If
 480:		End Try
 	End Sub
