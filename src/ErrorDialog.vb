@@ -14,10 +14,10 @@ Partial Public Class ErrorDialog
         Me.Height = 198
         ' Captions come from the language table by index and replace the designer texts, so edit
         ' the table rather than the designer.
-        Me.Text = PodTools.PodSyncHelper.lngBaseDir(27)
-        lblInfo1.Text = PodTools.PodSyncHelper.lngBaseDir(29)
-        lblInfo2.Text = PodTools.PodSyncHelper.lngBaseDir(165)
-        cmdCancel.Text = PodTools.PodSyncHelper.lngBaseDir(35)
-        cmdRetry.Text = PodTools.PodSyncHelper.lngBaseDir(36)
+        Me.Text = PodTools.PodSyncHelper.LangStrings(27)
+        lblInfo1.Text = PodTools.PodSyncHelper.LangStrings(29)
+        lblInfo2.Text = PodTools.PodSyncHelper.LangStrings(165)
+        cmdCancel.Text = PodTools.PodSyncHelper.LangStrings(35)
+        cmdRetry.Text = PodTools.PodSyncHelper.LangStrings(36)
     End Sub
 End Class

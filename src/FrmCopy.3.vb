@@ -39,9 +39,9 @@ Partial Public Class FrmCopy
         End If
 250:        If PodSyncHelper.DebugMode Then DebugLogger.LogUnhandledException(StringLookup.GetString(19212))
 260:        If frmStart.mnuCopyModeFull.Checked Then
-270:            DirectCast(PodSyncHelper.Device, IPod).FileSystem.FailsafeMode = True
+270:            DirectCast(PodSyncHelper.CurrentDevice, IPod).FileSystem.FailsafeMode = True
 280:        Else
-290:            DirectCast(PodSyncHelper.Device, IPod).FileSystem.FailsafeMode = False
+290:            DirectCast(PodSyncHelper.CurrentDevice, IPod).FileSystem.FailsafeMode = False
 300:        End If
 310:        Try
 320:            PodSyncHelper.IsCopying = True
@@ -275,13 +275,13 @@ Partial Public Class FrmCopy
 2640:           Dim copied As Boolean = False
 2650:           Dim timeSeed As Long = GetSecondOfTime(GetCurrentTime())
 2660:           Dim playlist As String = Trim(frmStart.cboPlaylists.Text)
-2670:           Dim podPlaylist As Playlist = DirectCast(PodSyncHelper.Device, IPod).Playlists.GetPlaylistByName(playlist)
+2670:           Dim podPlaylist As Playlist = DirectCast(PodSyncHelper.CurrentDevice, IPod).Playlists.GetPlaylistByName(playlist)
 2680:           If podPlaylist IsNot Nothing Then
 2690:           Else
 2700:               playlist = StringLookup.GetString(21354)
 2710:           End If
 2720:           If PodSyncHelper.DebugMode Then DebugLogger.LogUnhandledException(StringLookup.GetString(21376))
-2730:           For Each song As Track In PodSyncHelper.Tracks
+2730:           For Each song As Track In PodSyncHelper.CopyList
                 ' Moves the list view's selection to the track being processed. Any failure is
                 ' swallowed so the highlighting can never stop the copy.
                 Try
@@ -295,7 +295,7 @@ Partial Public Class FrmCopy
 2760:               Dim tempFileToDelete As String = ""
 2780:               trackIndex = trackIndex + 1
 2790:               separatorPos = 0
-2800:               lblCopying.Text = StringLookup.GetString(21480) & trackIndex & StringLookup.GetString(21500) & PodSyncHelper.Tracks.Count
+2800:               lblCopying.Text = StringLookup.GetString(21480) & trackIndex & StringLookup.GetString(21500) & PodSyncHelper.CopyList.Count
 2810:               lblCurrentFile.Text = song.Artist & StringLookup.GetString(21512) & song.Title
 2820:               XPBar0.Value = 0
 2830:               Application.DoEvents()
@@ -323,7 +323,7 @@ Partial Public Class FrmCopy
                         End If
 3080:                       Try
 3090:                           If song.Artist = "" And song.Album = "" Then
-3100:                               destPath = PodSyncHelper.LangStrings(66) & StringLookup.GetString(462) & PodSyncHelper.CleanFileName(song.Title, False, True) & devicePathTail
+3100:                               destPath = PodSyncHelper.LangStrings(66) & StringLookup.GetString(462) & PodSyncHelper.ShortenedString(song.Title, False, True) & devicePathTail
 3110:                           Else
 3130:                               If InStr(frmStart.txtOutPutFormat.Text, StringLookup.GetString(21826), CompareMethod.Text) = 0 Then
 3140:                                   frmStart.txtOutPutFormat.Text = Trim(frmStart.txtOutPutFormat.Text) & StringLookup.GetString(21834)
@@ -332,12 +332,12 @@ Partial Public Class FrmCopy
 3170:                               Dim titleText As String = song.Title
 3180:                               SetEnabledState(titleText, False)
 3190:                               Try
-3200:                                   artistName = PodSyncHelper.CleanFileName(Trim(song.Artist), False, True)
-3210:                                   albumName = PodSyncHelper.CleanFileName(Trim(song.Album), False, True)
-3220:                                   titleName = PodSyncHelper.CleanFileName(Trim(song.Title), False, True)
-3230:                                   genreName = PodSyncHelper.CleanFileName(Trim(song.Genre), False, True)
-3240:                                   trackName = PodSyncHelper.CleanFileName(Trim(CStr(song.TrackNumber)), False, True)
-3250:                                   yearName = PodSyncHelper.CleanFileName(Trim(CStr(song.Year)), False, True)
+3200:                                   artistName = PodSyncHelper.ShortenedString(Trim(song.Artist), False, True)
+3210:                                   albumName = PodSyncHelper.ShortenedString(Trim(song.Album), False, True)
+3220:                                   titleName = PodSyncHelper.ShortenedString(Trim(song.Title), False, True)
+3230:                                   genreName = PodSyncHelper.ShortenedString(Trim(song.Genre), False, True)
+3240:                                   trackName = PodSyncHelper.ShortenedString(Trim(CStr(song.TrackNumber)), False, True)
+3250:                                   yearName = PodSyncHelper.ShortenedString(Trim(CStr(song.Year)), False, True)
 3260:                               Catch ex As Exception
 3270:                               End Try
 3280:                               Try
@@ -347,7 +347,7 @@ Partial Public Class FrmCopy
 3320:                                   destPath = Replace(destPath, StringLookup.GetString(21914), genreName)
 3330:                                   destPath = Replace(destPath, StringLookup.GetString(21922), trackName)
 3340:                                   destPath = Replace(destPath, StringLookup.GetString(21930), yearName)
-3350:                                   destPath = PodSyncHelper.CleanFileName(destPath, False, False)
+3350:                                   destPath = PodSyncHelper.ShortenedString(destPath, False, False)
 3360:                               Catch ex As Exception
 3370:                               End Try
                         End If
@@ -358,9 +358,9 @@ Partial Public Class FrmCopy
 3520:                           Catch ex As Exception
 3530:                           End Try
 3540:                           Try
-3550:                               artistName = PodSyncHelper.CleanFileName(Trim(song.Artist), False, True)
-3560:                               albumName = PodSyncHelper.CleanFileName(Trim(song.Album), False, True)
-3570:                               titleName = PodSyncHelper.CleanFileName(Trim(song.Title), False, True)
+3550:                               artistName = PodSyncHelper.ShortenedString(Trim(song.Artist), False, True)
+3560:                               albumName = PodSyncHelper.ShortenedString(Trim(song.Album), False, True)
+3570:                               titleName = PodSyncHelper.ShortenedString(Trim(song.Title), False, True)
 3580:                           Catch ex As Exception
 3590:                               If artistName Is Nothing Then artistName = CStr(PodSyncHelper.LangStrings(66))
 3600:                               If albumName Is Nothing Then albumName = CStr(PodSyncHelper.LangStrings(66))
@@ -570,14 +570,14 @@ Partial Public Class FrmCopy
 5040:                           Dim tempSource As String = ""
 5050:                           tempSource = GetHostState() & Path.GetExtension(song.FilePath)
 5060:                           If PodSyncHelper.DebugMode Then DebugLogger.LogUnhandledException(StringLookup.GetString(22784) & tempSource)
-5070:                           If PodSyncHelper.DebugMode Then DebugLogger.LogUnhandledException(StringLookup.GetString(22834) & DirectCast(PodSyncHelper.Device, IPod).FileSystem.DriveLetter & song.FilePath)
-5080:                           If DirectCast(PodSyncHelper.Device, IPod).FileSystem.FileExists(DirectCast(PodSyncHelper.Device, IPod).FileSystem.DriveLetter & song.FilePath) Then
+5070:                           If PodSyncHelper.DebugMode Then DebugLogger.LogUnhandledException(StringLookup.GetString(22834) & DirectCast(PodSyncHelper.CurrentDevice, IPod).FileSystem.DriveLetter & song.FilePath)
+5080:                           If DirectCast(PodSyncHelper.CurrentDevice, IPod).FileSystem.FileExists(DirectCast(PodSyncHelper.CurrentDevice, IPod).FileSystem.DriveLetter & song.FilePath) Then
 5090:                               If PodSyncHelper.DebugMode Then DebugLogger.LogUnhandledException(StringLookup.GetString(22900))
 5100:                               If UCase(Trim(frmStart.cboAudioFormat.Text)) = StringLookup.GetString(19322) Then
-5110:                                   If PodSyncHelper.DebugMode Then DebugLogger.LogUnhandledException(StringLookup.GetString(22930) & DirectCast(PodSyncHelper.Device, IPod).FileSystem.DriveLetter & song.FilePath & StringLookup.GetString(22946) & destPath & StringLookup.GetString(22962))
+5110:                                   If PodSyncHelper.DebugMode Then DebugLogger.LogUnhandledException(StringLookup.GetString(22930) & DirectCast(PodSyncHelper.CurrentDevice, IPod).FileSystem.DriveLetter & song.FilePath & StringLookup.GetString(22946) & destPath & StringLookup.GetString(22962))
 5120:                                   Try
 5130:                                       Pause(10)
-5140:                                       DirectCast(PodSyncHelper.Device, IPod).FileSystem.CopyFileFromDevice(DirectCast(PodSyncHelper.Device, IPod).FileSystem.DriveLetter & song.FilePath, destPath)
+5140:                                       DirectCast(PodSyncHelper.CurrentDevice, IPod).FileSystem.CopyFileFromDevice(DirectCast(PodSyncHelper.CurrentDevice, IPod).FileSystem.DriveLetter & song.FilePath, destPath)
 5150:                                       tempFileToDelete = tempSource
 5160:                                       tempSource = destPath
 5170:                                       Pause(10)
@@ -591,10 +591,10 @@ Partial Public Class FrmCopy
 5250:                               Else
 5260:                                   If PodSyncHelper.DebugMode Then DebugLogger.LogUnhandledException(StringLookup.GetString(23052))
 5270:                                   If PodSyncHelper.DebugMode Then DebugLogger.LogUnhandledException(StringLookup.GetString(23120))
-5280:                                   If PodSyncHelper.DebugMode Then DebugLogger.LogUnhandledException(StringLookup.GetString(22930) & DirectCast(PodSyncHelper.Device, IPod).FileSystem.DriveLetter & song.FilePath & StringLookup.GetString(22946) & tempSource & StringLookup.GetString(22962))
+5280:                                   If PodSyncHelper.DebugMode Then DebugLogger.LogUnhandledException(StringLookup.GetString(22930) & DirectCast(PodSyncHelper.CurrentDevice, IPod).FileSystem.DriveLetter & song.FilePath & StringLookup.GetString(22946) & tempSource & StringLookup.GetString(22962))
 5290:                                   Try
 5300:                                       Pause(10)
-5310:                                       DirectCast(PodSyncHelper.Device, IPod).FileSystem.CopyFileFromDevice(DirectCast(PodSyncHelper.Device, IPod).FileSystem.DriveLetter & song.FilePath, tempSource)
+5310:                                       DirectCast(PodSyncHelper.CurrentDevice, IPod).FileSystem.CopyFileFromDevice(DirectCast(PodSyncHelper.CurrentDevice, IPod).FileSystem.DriveLetter & song.FilePath, tempSource)
 5320:                                       Pause(10)
                                         ' The device file is now in the temp folder under its
                                         ' original extension and is the encoder's source.
@@ -861,7 +861,7 @@ Partial Public Class FrmCopy
 7480:                       Else
 7490:                       End If
 7500:                       Try
-7510:                           If XPBar1.Value < 100 Then XPBar1.Value = CInt(trackIndex / PodSyncHelper.Tracks.Count * 100)
+7510:                           If XPBar1.Value < 100 Then XPBar1.Value = CInt(trackIndex / PodSyncHelper.CopyList.Count * 100)
 7520:                       Catch ex As Exception
 7530:                       End Try
 7540:                       If copied Or Not doCopy Then
@@ -877,7 +877,7 @@ Partial Public Class FrmCopy
 7620:               If createXml And File.Exists(destPath) Then
 7630:                   trackIds.Add(FindTrack(PlList, destPath, song))
 7640:               End If
-7650:               If PodSyncHelper.DebugMode Then DebugLogger.LogUnhandledException(StringLookup.GetString(24702) & trackIndex & StringLookup.GetString(24722) & PodSyncHelper.Tracks.Count)
+7650:               If PodSyncHelper.DebugMode Then DebugLogger.LogUnhandledException(StringLookup.GetString(24702) & trackIndex & StringLookup.GetString(24722) & PodSyncHelper.CopyList.Count)
 7660:               Try
 7670:                   If trackIndex Mod 10 = 0 Then
 7680:                       GC.Collect()

@@ -21,7 +21,7 @@ Public Class FrmMultiSelect
     End Sub
 
     Private Sub FrmMultiSelect_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        lblInfo.Text = CStr(PodSyncHelper.Messages(256))
+        lblInfo.Text = CStr(PodSyncHelper.LangStrings(256))
         ' Lets DoWork set ProgressBar1 and Me.Text from the worker thread without the cross-thread
         ' check throwing.
         CheckForIllegalCrossThreadCalls = False

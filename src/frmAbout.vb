@@ -16,7 +16,7 @@ Public Class frmAbout
     ''' </summary>
     Sub frmSoftware_Load(ByVal Sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         ' The Close caption comes from the language table so it matches the user's language.
-        cmdClose.Text = CStr(PodSyncHelper.LanguageStrings(164))
+        cmdClose.Text = CStr(PodSyncHelper.LangStrings(164))
         lblinfo2.Text = "Version " & Application.ProductVersion
 
         If PodSyncHelper.LanguageCode = "" Then

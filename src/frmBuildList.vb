@@ -18,7 +18,7 @@ Public Class frmBuildList
 
     Private Sub frmBuildList_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        Me.Text = CStr(CType(PodTools.PodSyncHelper.StoredText, Object())(160))
+        Me.Text = CStr(CType(PodTools.PodSyncHelper.LangStrings, Object())(160))
         ' DoWork sets ProgressBar1.Value and calls Close from the worker thread, which this check
         ' would otherwise reject.
         Control.CheckForIllegalCrossThreadCalls = False

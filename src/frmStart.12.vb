@@ -116,7 +116,7 @@ Partial Public Class frmStart
     ''' keys, so the last choice replaces any earlier one.
     ''' </summary>
     Private Sub RunStartupSequence(ByVal sender As Object, ByVal e As System.EventArgs)
-        ApplyVisualStyle(StringTable.StringLookup.GetString(2980))
+        SetLanguage(StringTable.StringLookup.GetString(2980))
         PodTools.PodSyncHelper.CurrentStyle = StringTable.StringLookup.GetString(2980)
         UpdateStyleMenu()
         SaveSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(26588), StringTable.StringLookup.GetString(1022), StringTable.StringLookup.GetString(2980))
@@ -126,7 +126,7 @@ Partial Public Class frmStart
     End Sub
 
     Private Sub RunAlternateStartupSequence(ByVal sender As Object, ByVal e As System.EventArgs)
-        ApplyVisualStyle(StringTable.StringLookup.GetString(3224))
+        SetLanguage(StringTable.StringLookup.GetString(3224))
         PodTools.PodSyncHelper.CurrentStyle = StringTable.StringLookup.GetString(3224)
         UpdateStyleMenu()
         SaveSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(26588), StringTable.StringLookup.GetString(1022), StringTable.StringLookup.GetString(3224))
@@ -134,7 +134,7 @@ Partial Public Class frmStart
     End Sub
 
     Private Sub RunSecondaryStartupSequence(ByVal sender As Object, ByVal e As System.EventArgs)
-        ApplyVisualStyle(StringTable.StringLookup.GetString(2804))
+        SetLanguage(StringTable.StringLookup.GetString(2804))
         PodTools.PodSyncHelper.CurrentStyle = StringTable.StringLookup.GetString(2804)
         UpdateStyleMenu()
         SaveSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(26588), StringTable.StringLookup.GetString(1022), StringTable.StringLookup.GetString(2804))
@@ -153,7 +153,7 @@ Partial Public Class frmStart
 
     Private Sub RunMainWorkflow(ByVal sender As Object, ByVal e As System.EventArgs)
         ' This applies the same style value as RunStartupSequence.
-        ApplyVisualStyle(StringTable.StringLookup.GetString(2980))
+        SetLanguage(StringTable.StringLookup.GetString(2980))
         PodTools.PodSyncHelper.CurrentStyle = StringTable.StringLookup.GetString(2980)
         UpdateStyleMenu()
         SaveSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(26588), StringTable.StringLookup.GetString(1022), StringTable.StringLookup.GetString(2980))
@@ -162,7 +162,7 @@ Partial Public Class frmStart
 
     Private Sub RunPlaybackWorkflow(ByVal sender As Object, ByVal e As System.EventArgs)
         ' This applies the same style value as RunSecondaryStartupSequence.
-        ApplyVisualStyle(StringTable.StringLookup.GetString(2804))
+        SetLanguage(StringTable.StringLookup.GetString(2804))
         PodTools.PodSyncHelper.CurrentStyle = StringTable.StringLookup.GetString(2804)
         UpdateStyleMenu()
         SaveSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(26588), StringTable.StringLookup.GetString(1022), StringTable.StringLookup.GetString(2804))
@@ -171,7 +171,7 @@ Partial Public Class frmStart
 
     Private Sub RunCheckedWorkflow(ByVal sender As Object, ByVal e As System.EventArgs)
         ' This applies the same style value as RunAlternateStartupSequence.
-        ApplyVisualStyle(StringTable.StringLookup.GetString(3224))
+        SetLanguage(StringTable.StringLookup.GetString(3224))
         PodTools.PodSyncHelper.CurrentStyle = StringTable.StringLookup.GetString(3224)
         UpdateStyleMenu()
         SaveSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(26588), StringTable.StringLookup.GetString(1022), StringTable.StringLookup.GetString(3224))
@@ -179,7 +179,7 @@ Partial Public Class frmStart
     End Sub
 
     Private Sub RunSchemeWorkflow(ByVal sender As Object, ByVal e As System.EventArgs)
-        ApplyVisualStyle(StringTable.StringLookup.GetString(1138))
+        SetLanguage(StringTable.StringLookup.GetString(1138))
         PodTools.PodSyncHelper.CurrentStyle = StringTable.StringLookup.GetString(1138)
         UpdateStyleMenu()
         SaveSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(26588), StringTable.StringLookup.GetString(1022), StringTable.StringLookup.GetString(1138))
@@ -187,7 +187,7 @@ Partial Public Class frmStart
     End Sub
 
     Private Sub RunSongToggleWorkflow(ByVal sender As Object, ByVal e As System.EventArgs)
-        ApplyVisualStyle(StringTable.StringLookup.GetString(1042))
+        SetLanguage(StringTable.StringLookup.GetString(1042))
         PodTools.PodSyncHelper.CurrentStyle = StringTable.StringLookup.GetString(1042)
         UpdateStyleMenu()
         SaveSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(26588), StringTable.StringLookup.GetString(1022), StringTable.StringLookup.GetString(1042))
@@ -195,7 +195,7 @@ Partial Public Class frmStart
     End Sub
 
     Private Sub RunFinalizeWorkflow(ByVal sender As Object, ByVal e As System.EventArgs)
-        ApplyVisualStyle(StringTable.StringLookup.GetString(1194))
+        SetLanguage(StringTable.StringLookup.GetString(1194))
         PodTools.PodSyncHelper.CurrentStyle = StringTable.StringLookup.GetString(1194)
         UpdateStyleMenu()
         SaveSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(26588), StringTable.StringLookup.GetString(1022), StringTable.StringLookup.GetString(1194))
@@ -203,7 +203,7 @@ Partial Public Class frmStart
     End Sub
 
     Private Sub RunCleanupWorkflow(ByVal sender As Object, ByVal e As System.EventArgs)
-        ApplyVisualStyle(StringTable.StringLookup.GetString(1060))
+        SetLanguage(StringTable.StringLookup.GetString(1060))
         PodTools.PodSyncHelper.CurrentStyle = StringTable.StringLookup.GetString(1060)
         UpdateStyleMenu()
         SaveSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(26588), StringTable.StringLookup.GetString(1022), StringTable.StringLookup.GetString(1060))

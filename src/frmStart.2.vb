@@ -76,7 +76,7 @@ Partial Public Class frmStart
             If GetSetting("iDump", "Settings", "PodLibDebug", "") = "" Then
                 PodSyncHelper.bEnableDebug = True
                 mnuDebugOn2.Checked = True
-                Me.mnuDebugOn2.Text = CStr(PodSyncHelper.Messages(162))
+                Me.mnuDebugOn2.Text = CStr(PodSyncHelper.LangStrings(162))
                 SaveSetting("iDump", "Settings", "PodLibDebug", True)
             End If
 
@@ -86,18 +86,18 @@ Partial Public Class frmStart
             If Not CBool(GetSetting("iDump", "Settings", "PodLibDebug", False)) Then
                 mnuDebugOn2.Checked = False
                 PodSyncHelper.bEnableDebug = False
-                Me.mnuDebugOn2.Text = CStr(PodSyncHelper.Messages(163))
+                Me.mnuDebugOn2.Text = CStr(PodSyncHelper.LangStrings(163))
             Else
                 PodSyncHelper.bEnableDebug = True
                 mnuDebugOn2.Checked = True
-                Me.mnuDebugOn2.Text = CStr(PodSyncHelper.Messages(162))
+                Me.mnuDebugOn2.Text = CStr(PodSyncHelper.LangStrings(162))
             End If
 
             ' On this one machine name, debug logging is forced on whatever was saved.
             If My.Computer.Name.ToLower() = "dev-workstation" Then
                 PodSyncHelper.bEnableDebug = True
                 mnuDebugOn2.Checked = True
-                Me.mnuDebugOn2.Text = CStr(PodSyncHelper.Messages(162))
+                Me.mnuDebugOn2.Text = CStr(PodSyncHelper.LangStrings(162))
             End If
 
             lblOutputPreView.Text = GetSetting("iDump", "Settings", "OutputPreview", "")

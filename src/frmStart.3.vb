@@ -76,7 +76,7 @@ Partial Public Class frmStart
             Application.DoEvents()
             ' A selection matching none of these cases leaves SetLanguage uncalled, but
             ' ApplyLanguage still runs.
-            Select Case PodSyncHelper.SelectedLanguage
+            Select Case PodSyncHelper.Curlang
                 Case StringTable.StringLookup.GetString(1060)
                     SetLanguage(StringTable.StringLookup.GetString(1060))
                 Case StringTable.StringLookup.GetString(1042)
@@ -103,7 +103,7 @@ Partial Public Class frmStart
         ' Application.Exit only queues shutdown and returns, so the Return is what stops the rest
         ' of startup from running after Cancel.
         If IsItunesRunning() Then
-            result = MsgBox(PodSyncHelper.LanguageStrings(198), MsgBoxStyle.OkCancel, StringTable.StringLookup.GetString(39600))
+            result = MsgBox(PodSyncHelper.LangStrings(198), MsgBoxStyle.OkCancel, StringTable.StringLookup.GetString(39600))
             If result = MsgBoxResult.Cancel Then
                 PodLib.DebugLogger.LogUnhandledException(StringTable.StringLookup.GetString(39618))
                 Application.Exit()
@@ -134,11 +134,11 @@ Partial Public Class frmStart
             If Not IsItunesInstalled() And Not _errorShown Then
                 _errorShown = True
                 SaveSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(4220), StringTable.StringLookup.GetString(39914), CStr(False))
-                message = CStr(PodSyncHelper.LanguageStrings(253))
+                message = CStr(PodSyncHelper.LangStrings(253))
             ElseIf Not IsDeviceSupportInstalled() And Not _errorShown Then
                 _errorShown = True
                 SaveSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(4220), StringTable.StringLookup.GetString(39914), CStr(False))
-                message = CStr(PodSyncHelper.LanguageStrings(254))
+                message = CStr(PodSyncHelper.LangStrings(254))
             End If
             ' When the value is absent, it defaults to "True", so the box shows. A stored value
             ' that CBool cannot parse throws here.
@@ -149,9 +149,9 @@ Partial Public Class frmStart
                     infoBox.lblInfo.Text = message
                     ' The flag is cleared before ShowDialog so an earlier answer cannot suppress
                     ' this box.
-                    PodSyncHelper.MsgBoxDontShowAgain = False
+                    PodSyncHelper.DoNotShowAgain = False
                     infoBox.ShowDialog()
-                    If PodSyncHelper.MsgBoxDontShowAgain Then
+                    If PodSyncHelper.DoNotShowAgain Then
                         SaveSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(1002), StringTable.StringLookup.GetString(39936), CStr(False))
                     End If
                 End If

@@ -44,7 +44,7 @@ Partial Public Class frmStart
                 Try
                     bResult = olvSongs.Items.Count > 0
                     If bResult = True Then
-                        sBarSongs2.Text = CStr(CType(PodTools.PodSyncHelper.g_aStringsLanguage, Object())(42) & StringTable.StringLookup.GetString(24794) & CType(PodTools.PodSyncHelper.g_oPod, PodLib.IPod).Playlists(0).TrackCount)
+                        sBarSongs2.Text = CStr(CType(PodTools.PodSyncHelper.LangStrings, Object())(42) & StringTable.StringLookup.GetString(24794) & CType(PodTools.PodSyncHelper.CurrentDevice, PodLib.IPod).Playlists(0).TrackCount)
                         olvSongs.SelectedIndex = 1
                     End If
                 Catch ex As Exception
@@ -63,12 +63,12 @@ Partial Public Class frmStart
                         If bResult = True Then
                             Dim msgInfo As New MyMsgBox
                             msgInfo.StartPosition = FormStartPosition.CenterParent
-                            msgInfo.lblInfo.Text = CStr(CType(PodTools.PodSyncHelper.g_aStringsLanguage, Object())(253))
+                            msgInfo.lblInfo.Text = CStr(CType(PodTools.PodSyncHelper.LangStrings, Object())(253))
                             ' Reset before the dialog opens. Only the dialog setting it back to
                             ' True makes the notice below show again.
-                            PodTools.PodSyncHelper.g_bContinueSetup = False
+                            PodTools.PodSyncHelper.DoNotShowAgain = False
                             msgInfo.ShowDialog()
-                            bResult = PodTools.PodSyncHelper.g_bContinueSetup
+                            bResult = PodTools.PodSyncHelper.DoNotShowAgain
                             If bResult = True Then ShowNotice(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(1002), StringTable.StringLookup.GetString(39936), False)
                         End If
                     Else
@@ -82,10 +82,10 @@ Partial Public Class frmStart
                             If bResult = True Then
                                 Dim msgDevice As New MyMsgBox
                                 msgDevice.StartPosition = FormStartPosition.CenterParent
-                                msgDevice.lblInfo.Text = CStr(CType(PodTools.PodSyncHelper.g_aStringsLanguage, Object())(254))
-                                PodTools.PodSyncHelper.g_bContinueSetup = False
+                                msgDevice.lblInfo.Text = CStr(CType(PodTools.PodSyncHelper.LangStrings, Object())(254))
+                                PodTools.PodSyncHelper.DoNotShowAgain = False
                                 msgDevice.ShowDialog()
-                                bResult = PodTools.PodSyncHelper.g_bContinueSetup
+                                bResult = PodTools.PodSyncHelper.DoNotShowAgain
                                 If bResult = True Then ShowNotice(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(1002), StringTable.StringLookup.GetString(47336), False)
                             End If
                         End If

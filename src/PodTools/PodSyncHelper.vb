@@ -61,6 +61,92 @@ Module PodSyncHelper
     ''' </summary>
     Public JustBooted As Boolean = True
 
+#Region " Shared state "
+    ''' <summary>
+    ''' The language table, indexed as the forms read it; InitializeDefaults loads the English one.
+    ''' </summary>
+    Public LangStrings As String() = New String(259) {}
+    Public Curlang As String = ""
+    Public LanguageSetting As String = ""
+    Public LanguageCode As String = ""
+    Public CurrentStyle As String = ""
+    ''' <summary>
+    ''' The player the program works with; Nothing until one is loaded.
+    ''' </summary>
+    Public CurrentDevice As Object = Nothing
+    Public TargetDevice As Object = Nothing
+    Public DeviceType As String = ""
+    Public Devices As New List(Of PodLib.IPod)
+    Public WritableDevices As New List(Of PodLib.IPod)
+    Public FirewireIds As New List(Of String)
+    Public CachedItems As New List(Of Object)
+    ''' <summary>
+    ''' The checked songs that CopyFiles hands to FrmCopy.
+    ''' </summary>
+    Public CopyList As New List(Of PodLib.Parsers.iTunesDB.Track)
+    Public DebugLogging As Boolean = False
+    Public bEnableDebug As Boolean = False
+    Public VerboseLogging As Boolean = False
+    Public LogStartup As Boolean = False
+    Public DoNotShowAgain As Boolean = False
+    Public RetrySearch As Boolean = False
+    Public FirstRunDone As Boolean = False
+    Public FormClosing As Boolean = False
+    Public IsBusy As Boolean = False
+    Public IsLoading As Boolean = False
+    Public IsCopying As Boolean = False
+    Public IsCopyRunning As Boolean = False
+    Public MainAC As Boolean = False
+    Public SuppressMessages As Boolean = False
+    Public MessageCount As Integer = 0
+    Public LastMessage As String = ""
+    Public FileNamePattern As String = ""
+    Public DefaultOutputPath As String = ""
+    Public strDestPath As String = ""
+    Public ExistingFileAction As String = ""
+    Public CoverLookupEnabled As Boolean = False
+    Public MB As Long = 50
+    Public iRiver As Object = Nothing
+    Public bMTPSupport As Boolean = False
+    Public g_bAppClosing As Boolean = False
+    Public g_bStartupBusy As Boolean = False
+    Public g_iTunesPlaylist_DestinationGUID As String = ""
+    Public UpdateCheckKey As String = ""
+    Public AutoCheckForUpdates As Boolean = False
+    Public IsUpdateEntitled As Boolean = False
+    ''' <summary>
+    ''' The unregistered state: nothing in the program clears these.
+    ''' </summary>
+    Public ReadOnly TrialMode As Boolean = True
+    Public ReadOnly IsLimited As Boolean = True
+    Public ReadOnly IsLimitedMode As Boolean = True
+
+    ''' <summary>
+    ''' Debug output follows the debug menu, as DebugLogging does.
+    ''' </summary>
+    Public ReadOnly Property DebugMode As Boolean
+        Get
+            Return DebugLogging
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Fills LangStrings from the language file of that name beside the program; returns False
+    ''' and keeps the current table when there is no such file.
+    ''' </summary>
+    Public Function LoadLanguage(ByVal name As String) As Boolean
+        Dim sFile As String = System.IO.Path.Combine(System.IO.Path.Combine(Application.StartupPath, "Languages"), name & ".lng")
+        If Not System.IO.File.Exists(sFile) Then Return False
+        Dim table As String() = New String(259) {}
+        For Each line As String In System.IO.File.ReadAllLines(sFile)
+            Dim eq As Integer = line.IndexOf("="c)
+            If eq > 0 Then table(CInt(line.Substring(0, eq))) = line.Substring(eq + 1)
+        Next
+        LangStrings = table
+        Return True
+    End Function
+#End Region
+
 #Region " Win API "
     ''' <summary>
     ''' Finds a top-level window by its class name and title.
