@@ -148,7 +148,7 @@ Partial Public Class frmStart
     End Sub
 
     Private Sub OnActionRequested(ByVal sender As Object, ByVal e As System.EventArgs)
-        EnableDisableEvents()
+        CopyFiles()
     End Sub
 
     Private Sub RunMainWorkflow(ByVal sender As Object, ByVal e As System.EventArgs)

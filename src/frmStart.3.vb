@@ -102,7 +102,7 @@ Partial Public Class frmStart
         End If
         ' Application.Exit only queues shutdown and returns, so the Return is what stops the rest
         ' of startup from running after Cancel.
-        If IsItunesRunning() Then
+        If IsAppWindowOpen() Then
             result = MsgBox(PodSyncHelper.LangStrings(198), MsgBoxStyle.OkCancel, StringTable.StringLookup.GetString(39600))
             If result = MsgBoxResult.Cancel Then
                 PodLib.DebugLogger.LogUnhandledException(StringTable.StringLookup.GetString(39618))
@@ -112,9 +112,9 @@ Partial Public Class frmStart
             If PodSyncHelper.LogStartup Then
                 PodLib.DebugLogger.LogUnhandledException(StringTable.StringLookup.GetString(39696))
             End If
-            CloseItunes()
+            KillAppWindow()
             ' The two one-second pauses, each followed by DoEvents, keep the window repainting
-            ' during about two seconds of waiting after CloseItunes.
+            ' during about two seconds of waiting after KillAppWindow.
             Thread.Sleep(1000)
             Application.DoEvents()
             Thread.Sleep(1000)
@@ -124,7 +124,7 @@ Partial Public Class frmStart
         If PodSyncHelper.LogStartup Then
             PodLib.DebugLogger.LogUnhandledException(StringTable.StringLookup.GetString(39738))
         End If
-        If Not IsDeviceSupportInstalled() Then
+        If Not IsMobileDeviceSupported() Then
             If PodSyncHelper.LogStartup Then
                 PodLib.DebugLogger.LogUnhandledException(StringTable.StringLookup.GetString(39856))
             End If
@@ -135,7 +135,7 @@ Partial Public Class frmStart
                 _errorShown = True
                 SaveSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(4220), StringTable.StringLookup.GetString(39914), CStr(False))
                 message = CStr(PodSyncHelper.LangStrings(253))
-            ElseIf Not IsDeviceSupportInstalled() And Not _errorShown Then
+            ElseIf Not IsMobileDeviceSupported() And Not _errorShown Then
                 _errorShown = True
                 SaveSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(4220), StringTable.StringLookup.GetString(39914), CStr(False))
                 message = CStr(PodSyncHelper.LangStrings(254))

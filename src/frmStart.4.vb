@@ -295,7 +295,7 @@ Partial Public Class frmStart
     Private Sub HandleFormEvent(sender As Object, e As EventArgs)
 
 
-        CctrlHexView()
+        LogStartupMessage()
     End Sub
 
 End Class

@@ -24,7 +24,7 @@ Partial Public Class frmStart
 #Region "Playlist"
 
 	Private Sub OnFormLoad(ByVal sender As System.Object, ByVal e As System.EventArgs)
-		InitializeDevices()
+		LoadIPodsAndLibrary()
 
 	End Sub
 
@@ -161,10 +161,10 @@ Partial Public Class frmStart
 220:			Application.DoEvents()
 230:			Debug.WriteLine(Now.ToString())
 240:			If lstPlaylists.TrackCount > 1000 Then
-250:				SetAreaText(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(4220), StringTable.StringLookup.GetString(4236), dBool(False))
+250:				SaveSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(4220), StringTable.StringLookup.GetString(4236), CStr(False))
 260:				Argghhh(50)
 270:				Application.DoEvents()
-280:				SetAreaText(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(4220), StringTable.StringLookup.GetString(4236), dBool(False))
+280:				SaveSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(4220), StringTable.StringLookup.GetString(4236), CStr(False))
 290:				Transcoding(GetPrimaryWorker())
 300:				Application.DoEvents()
 310:				Argghhh(100)
@@ -183,7 +183,7 @@ Partial Public Class frmStart
 
 400:			Try
 410:				Console.WriteLine(StringTable.StringLookup.GetString(46100))
-420:				SetAreaText(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(4220), StringTable.StringLookup.GetString(4236), dBool(True))
+420:				SaveSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(4220), StringTable.StringLookup.GetString(4236), CStr(True))
 430:				StopTranscoding(GetPrimaryWorker())
 440:			Catch ex As Exception
 450:			End Try

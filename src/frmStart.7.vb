@@ -172,7 +172,7 @@ Partial Public Class frmStart
 
     Private Sub EditPlayLists(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
 
-        PlaylistManage.Show(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(4220), StringTable.StringLookup.GetString(27560), "")
+        SaveSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(4220), StringTable.StringLookup.GetString(27560), "")
 
         ' The first-run form is shown once; after that, the device search form is shown instead.
         If Not PodSyncHelper.FirstRunDone Then

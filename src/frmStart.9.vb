@@ -13,7 +13,7 @@ Partial Public Class frmStart
         If bResult = True Then Exit Sub
 
         Try
-            bResult = CBool(AskQuestion(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(4220), StringTable.StringLookup.GetString(39914), False))
+            bResult = CBool(GetSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(4220), StringTable.StringLookup.GetString(39914), False))
 
             If bResult = True Then
                 ' The update timer stays off from here until the checks below finish.
@@ -58,8 +58,8 @@ Partial Public Class frmStart
                         ' _errorShown limits this form to at most one of the two problem
                         ' explanations.
                         _errorShown = True
-                        ShowNotice(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(4220), StringTable.StringLookup.GetString(39914), False)
-                        bResult = CBool(AskQuestion(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(1002), StringTable.StringLookup.GetString(39936), True))
+                        SaveSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(4220), StringTable.StringLookup.GetString(39914), False)
+                        bResult = CBool(GetSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(1002), StringTable.StringLookup.GetString(39936), True))
                         If bResult = True Then
                             Dim msgInfo As New MyMsgBox
                             msgInfo.StartPosition = FormStartPosition.CenterParent
@@ -69,7 +69,7 @@ Partial Public Class frmStart
                             PodTools.PodSyncHelper.DoNotShowAgain = False
                             msgInfo.ShowDialog()
                             bResult = PodTools.PodSyncHelper.DoNotShowAgain
-                            If bResult = True Then ShowNotice(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(1002), StringTable.StringLookup.GetString(39936), False)
+                            If bResult = True Then SaveSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(1002), StringTable.StringLookup.GetString(39936), False)
                         End If
                     Else
                         ' Reached only when the media player is installed. Device support is
@@ -77,8 +77,8 @@ Partial Public Class frmStart
                         bResult = Not IsMobileDeviceSupported() And Not _errorShown
                         If bResult = True Then
                             _errorShown = True
-                            ShowNotice(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(4220), StringTable.StringLookup.GetString(39914), False)
-                            bResult = CBool(AskQuestion(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(1002), StringTable.StringLookup.GetString(47336), True))
+                            SaveSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(4220), StringTable.StringLookup.GetString(39914), False)
+                            bResult = CBool(GetSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(1002), StringTable.StringLookup.GetString(47336), True))
                             If bResult = True Then
                                 Dim msgDevice As New MyMsgBox
                                 msgDevice.StartPosition = FormStartPosition.CenterParent
@@ -86,13 +86,13 @@ Partial Public Class frmStart
                                 PodTools.PodSyncHelper.DoNotShowAgain = False
                                 msgDevice.ShowDialog()
                                 bResult = PodTools.PodSyncHelper.DoNotShowAgain
-                                If bResult = True Then ShowNotice(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(1002), StringTable.StringLookup.GetString(47336), False)
+                                If bResult = True Then SaveSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(1002), StringTable.StringLookup.GetString(47336), False)
                             End If
                         End If
                     End If
                 End If
 
-                ShowNotice(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(4220), StringTable.StringLookup.GetString(39914), False)
+                SaveSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(4220), StringTable.StringLookup.GetString(39914), False)
                 UpdateTimer.Enabled = True
             End If
         Catch ex As Exception
@@ -140,7 +140,7 @@ Partial Public Class frmStart
     End Function
 
     Private Sub OnNoticeClick(ByVal sender As Object, ByVal e As System.EventArgs)
-        ShowNotice(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(4220), StringTable.StringLookup.GetString(39914), True)
+        SaveSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(4220), StringTable.StringLookup.GetString(39914), True)
     End Sub
 
     Private Sub OnBackgroundWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
