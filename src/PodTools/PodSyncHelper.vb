@@ -379,7 +379,7 @@ Private Function SendMessage(ByVal WindowHandle As IntPtr, ByVal Message As Inte
         Dim sExcluded As String = String.Empty
         Dim sParts() As String = sExcluded.Split(";"c)
 
-        For i As Integer = 0 To My.Computer.FileSystem.Drives.Count - 1
+        For i As Integer = 0 To Global.iDump.My.Computer.FileSystem.Drives.Count - 1
             For j As Integer = 0 To sParts.Length - 1
                 If sParts(j).Contains(CStr(strPath)) Then
                     Return True
