@@ -257,9 +257,9 @@ Partial Public Class FrmCopy
 2440:           outputFolder = Trim(frmStart.txtBrowsePath.Text)
 2450:           If Strings.Right(outputFolder, 1) <> StringLookup.GetString(462) Then outputFolder = outputFolder & StringLookup.GetString(462)
 2460:           If Strings.Right(PodSyncHelper.DefaultOutputPath, 1) = StringLookup.GetString(462) Then PodSyncHelper.DefaultOutputPath = Strings.Left(PodSyncHelper.DefaultOutputPath, Len(PodSyncHelper.DefaultOutputPath) - 1)
-2470:           SetEnabledState(outputFolder, True)
+2470:           PodSyncHelper.FiFilter(outputFolder, True)
 2480:           If PodSyncHelper.DebugMode Then DebugLogger.LogUnhandledException(StringLookup.GetString(21150))
-2490:           Dim startTime As Object = GetHostValue()
+2490:           Dim startTime As Object = PodSyncHelper.GetTimeString()
 2500:           ProcessHostItem(StringLookup.GetString(21176))
 2510:           ProcessHostItem(StringLookup.GetString(21238))
 2520:           If PodSyncHelper.DebugMode Then DebugLogger.LogUnhandledException(StringLookup.GetString(21300))
@@ -267,7 +267,7 @@ Partial Public Class FrmCopy
 2550:           Dim PlList As PlayCountLogger = Nothing
 2560:           If createXml Then
 2570:               PlList = New PlayCountLogger(outputFolder)
-2580:               ReloadItems(PlList)
+2580:               PlList.EndSession()
 2590:           End If
 2600:           Dim trackIds As New List(Of Long)()
 2610:           Dim deleteExisting As Boolean = False
@@ -302,8 +302,8 @@ Partial Public Class FrmCopy
 2840:               pathLength = Len(song.FilePath)
 2850:               If PodSyncHelper.DebugMode Then DebugLogger.LogUnhandledException(StringLookup.GetString(21522))
 2860:               If Trim(song.FilePath) = "" Then
-2870:                   lstErrors.Items.Add(GetHostValue() & StringLookup.GetString(21592))
-2880:                   lstErrors.Items.Add(GetHostValue() & StringLookup.GetString(21700) & song.Title & StringLookup.GetString(21726) & song.Artist)
+2870:                   lstErrors.Items.Add(PodSyncHelper.GetTimeString() & StringLookup.GetString(21592))
+2880:                   lstErrors.Items.Add(PodSyncHelper.GetTimeString() & StringLookup.GetString(21700) & song.Title & StringLookup.GetString(21726) & song.Artist)
 2890:               Else
 2910:                   If InStr(song.FilePath, StringLookup.GetString(21750)) = 0 Then
 2920:                   Else
@@ -317,7 +317,7 @@ Partial Public Class FrmCopy
 3010:                       Loop
 3020:                       If _cancelRequested Then
 3030:                           cmdCancel.Enabled = False
-3040:                           lstErrors.Items.Add(GetHostValue() & PodSyncHelper.LangStrings(241))
+3040:                           lstErrors.Items.Add(PodSyncHelper.GetTimeString() & PodSyncHelper.LangStrings(241))
 3050:                           ProcessHostItem(StringLookup.GetString(21756))
 3060:                           GoTo 7810
                         End If
@@ -330,7 +330,7 @@ Partial Public Class FrmCopy
 3150:                               End If
 3160:                               If PodSyncHelper.DebugMode Then DebugLogger.LogUnhandledException(StringLookup.GetString(21844))
 3170:                               Dim titleText As String = song.Title
-3180:                               SetEnabledState(titleText, False)
+3180:                               PodSyncHelper.FiFilter(titleText, False)
 3190:                               Try
 3200:                                   artistName = PodSyncHelper.ShortenedString(Trim(song.Artist), False, True)
 3210:                                   albumName = PodSyncHelper.ShortenedString(Trim(song.Album), False, True)
@@ -354,7 +354,7 @@ Partial Public Class FrmCopy
 3470:                           Try
 3490:                               destPath = outputFolder & destPath
 3500:                               destPath = destPath & devicePathTail
-3510:                               destPath = GetHostData(destPath)
+3510:                               destPath = PodSyncHelper.ShortenedString(destPath, True, False)
 3520:                           Catch ex As Exception
 3530:                           End Try
 3540:                           Try
@@ -560,15 +560,15 @@ Partial Public Class FrmCopy
 4940:                           Catch ex As Exception
 4950:                               If PodSyncHelper.DebugMode Then DebugLogger.LogUnhandledException(StringLookup.GetString(22528) & ex.Message)
 4960:                               If PodSyncHelper.DebugMode Then DebugLogger.LogUnhandledException(StringLookup.GetString(22624) & song.Title & StringLookup.GetString(21726) & song.Artist)
-4970:                               lstErrors.Items.Add(GetHostValue() & StringLookup.GetString(22648) & ex.Message)
-4980:                               lstErrors.Items.Add(GetHostValue() & StringLookup.GetString(21700) & song.Title & StringLookup.GetString(21726) & song.Artist)
+4970:                               lstErrors.Items.Add(PodSyncHelper.GetTimeString() & StringLookup.GetString(22648) & ex.Message)
+4980:                               lstErrors.Items.Add(PodSyncHelper.GetTimeString() & StringLookup.GetString(21700) & song.Title & StringLookup.GetString(21726) & song.Artist)
 4990:                           End Try
 5000:                       End If
 5010:                       If doCopy Then
 5020:                           If PodSyncHelper.DebugMode Then DebugLogger.LogUnhandledException(StringLookup.GetString(22746))
 5030:                           _cddbLookupSucceeded = False
 5040:                           Dim tempSource As String = ""
-5050:                           tempSource = GetHostState() & Path.GetExtension(song.FilePath)
+5050:                           tempSource = PodSyncHelper.NewTempFileName() & Path.GetExtension(song.FilePath)
 5060:                           If PodSyncHelper.DebugMode Then DebugLogger.LogUnhandledException(StringLookup.GetString(22784) & tempSource)
 5070:                           If PodSyncHelper.DebugMode Then DebugLogger.LogUnhandledException(StringLookup.GetString(22834) & DirectCast(PodSyncHelper.CurrentDevice, IPod).FileSystem.DriveLetter & song.FilePath)
 5080:                           If DirectCast(PodSyncHelper.CurrentDevice, IPod).FileSystem.FileExists(DirectCast(PodSyncHelper.CurrentDevice, IPod).FileSystem.DriveLetter & song.FilePath) Then
@@ -710,10 +710,10 @@ Partial Public Class FrmCopy
 5970:                                           If Trim(_coverPicturePath) = "" And PodSyncHelper.CoverLookupEnabled Then _coverPicturePath = audioDjStudio1.CdAlbumCoverFileGetSync(song.Artist, song.Album, "", AudioDjStudio.enumCdCoverSizes.CD_COVER_SIZE_MEDIUM)
 5980:                                           Dim newCoverPath As String = GetTempDirectory() & StringLookup.GetString(23690) & artistName & StringLookup.GetString(23690) & albumName & StringLookup.GetString(23696)
 5990:                                           If Trim(_coverPicturePath) <> "" Then
-6000:                                               If File.Exists(_coverPicturePath) And GetHostSize(_coverPicturePath) > 0 Then
+6000:                                               If File.Exists(_coverPicturePath) And PodSyncHelper.GetFileSize(_coverPicturePath) > 0 Then
 6010:                                                   If PodSyncHelper.DebugMode Then DebugLogger.LogUnhandledException(StringLookup.GetString(23932))
 6020:                                                   _cddbLookupSucceeded = False
-6030:                                                   PrintDebug(StringLookup.GetString(24050) & GetHostSize(_coverPicturePath))
+6030:                                                   PrintDebug(StringLookup.GetString(24050) & PodSyncHelper.GetFileSize(_coverPicturePath))
 6040:                                                   Try
 6050:                                                       newCoverPath = newCoverPath & StringLookup.GetString(23696)
 6060:                                                       CopyFile(_coverPicturePath, newCoverPath)
@@ -739,9 +739,9 @@ Partial Public Class FrmCopy
 6260:                                           If Trim(_coverPicturePath) = "" And PodSyncHelper.CoverLookupEnabled Then _coverPicturePath = audioDjStudio1.CdAlbumCoverFileGetSync(song.Artist, song.Album, "", AudioDjStudio.enumCdCoverSizes.CD_COVER_SIZE_MEDIUM)
 6270:                                           If Trim(_coverPicturePath) <> "" Then
 6280:                                               If PodSyncHelper.DebugMode Then DebugLogger.LogUnhandledException(StringLookup.GetString(24222))
-6290:                                               If File.Exists(_coverPicturePath) And GetHostSize(_coverPicturePath) > 0 Then
+6290:                                               If File.Exists(_coverPicturePath) And PodSyncHelper.GetFileSize(_coverPicturePath) > 0 Then
 6300:                                                   _cddbLookupSucceeded = False
-6310:                                                   PrintDebug(StringLookup.GetString(24050) & GetHostSize(_coverPicturePath))
+6310:                                                   PrintDebug(StringLookup.GetString(24050) & PodSyncHelper.GetFileSize(_coverPicturePath))
 6320:                                                   Try
 6330:                                                       altCoverPath = altCoverPath & StringLookup.GetString(23696)
 6340:                                                       CopyFile(_coverPicturePath, altCoverPath)
@@ -875,7 +875,7 @@ Partial Public Class FrmCopy
                 End If
 7610:               xBarLoop.Value = 100
 7620:               If createXml And File.Exists(destPath) Then
-7630:                   trackIds.Add(FindTrack(PlList, destPath, song))
+7630:                   trackIds.Add(PlList.ResolveSequence(destPath, song))
 7640:               End If
 7650:               If PodSyncHelper.DebugMode Then DebugLogger.LogUnhandledException(StringLookup.GetString(24702) & trackIndex & StringLookup.GetString(24722) & PodSyncHelper.CopyList.Count)
 7660:               Try
@@ -894,18 +894,18 @@ Partial Public Class FrmCopy
 7720:           Next
 7730:           If createXml Then
 7740:               If PodSyncHelper.DebugMode Then DebugLogger.LogUnhandledException(StringLookup.GetString(24746))
-7750:               StartProcessing(PlList)
-7760:               StopProcessing(PlList)
+7750:               PlList.WriteClosingDivider()
+7760:               PlList.WriteDetailsHeader()
 7770:               PlList.WriteTrackList(playlist, trackIds)
-7780:               ResetState(PlList)
-7790:               SaveState(PlList)
+7780:               PlList.EndBlock()
+7790:               PlList.FinishWriting()
 7800:           End If
 7810:           XPBar1.Value = 100
 7820:           If lstErrors.Items.Count > 0 Then
 7830:               Me.Height = 370
 7840:           End If
 7850:           lstErrors.Refresh()
-7860:           lblCurrentFile.Text = CStr(PodSyncHelper.LangStrings(54) & StringLookup.GetString(24794) & startTime & StringLookup.GetString(21512) & PodSyncHelper.LangStrings(10) & StringLookup.GetString(24800) & GetHostValue())
+7860:           lblCurrentFile.Text = CStr(PodSyncHelper.LangStrings(54) & StringLookup.GetString(24794) & startTime & StringLookup.GetString(21512) & PodSyncHelper.LangStrings(10) & StringLookup.GetString(24800) & PodSyncHelper.GetTimeString())
 7870:           Me.Refresh()
 7880:           frmStart.Refresh()
 7890:           lblCopying.Text = CStr(PodSyncHelper.LangStrings(53))
@@ -924,7 +924,7 @@ Partial Public Class FrmCopy
 7970:           If PodSyncHelper.DebugMode Then DebugLogger.LogUnhandledException(StringLookup.GetString(25032))
 7980:       Catch ex As Exception
 8010:           DebugLogger.LogUnhandledException(Err.Description & StringLookup.GetString(25062) & CStr(Erl()))
-8020:           RunHostCommand(ex)
+8020:           PodSyncHelper.ErrorReport(ex)
 8030:       End Try
     End Sub
 

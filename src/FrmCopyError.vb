@@ -15,4 +15,30 @@ Public Class FrmCopyError
         ' The designer enables this timer at 1000 ms; disabling it here makes it tick only once.
         tmrStart.Enabled = False
     End Sub
+
+    Private Sub FrmCopyError_Load(ByVal sender As Object, ByVal e As EventArgs)
+        PodTools.PodSyncHelper.ExistingFileAction = ""
+    End Sub
+
+    ' Each answer stores the value CopySelectedTracks compares and closes the window.
+    Private Sub Answer(ByVal id As Integer)
+        PodTools.PodSyncHelper.ExistingFileAction = StringTable.StringLookup.GetString(id)
+        Close()
+    End Sub
+
+    Private Sub OnYesClick(ByVal sender As Object, ByVal e As EventArgs)
+        Answer(22124)
+    End Sub
+
+    Private Sub OnYesAllClick(ByVal sender As Object, ByVal e As EventArgs)
+        Answer(22190)
+    End Sub
+
+    Private Sub OnNoClick(ByVal sender As Object, ByVal e As EventArgs)
+        Answer(22270)
+    End Sub
+
+    Private Sub OnNoAllClick(ByVal sender As Object, ByVal e As EventArgs)
+        Answer(22332)
+    End Sub
 End Class

@@ -16,8 +16,6 @@ Namespace Global.PlaybackSync
         ''' </summary>
         Sub New(ByVal folderPath As String)
 
-            InitializeInstance(Me)
-
             Me.currentId = DateTime.Now.Ticks
 
             Me.dateSuffix = String.Format(StringLookup.GetString(48686), DateTime.Now) & StringLookup.GetString(48720) & String.Format(StringLookup.GetString(48726), DateTime.Now)

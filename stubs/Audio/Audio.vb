@@ -154,6 +154,7 @@ Namespace AudioSoundRecorder
         Public Event RecordingStopped(ByVal sender As Object, ByVal e As RecordingStoppedEventArgs)
         Public Event SoundExportPerc(ByVal sender As Object, ByVal e As SoundExportPercEventArgs)
         Public Event WaveAnalysisPerc(ByVal sender As Object, ByVal e As WaveAnalysisPercEventArgs)
+        Public Event RecordingPerc(ByVal sender As Object, ByVal e As RecordingPercEventArgs)
 
         ' No encoder is present here: every encode is refused.
         Public Function StartFromFile(ByVal outputPath As String, ByVal inputPath As String) As enumErrorCodes

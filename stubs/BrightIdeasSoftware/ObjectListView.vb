@@ -362,7 +362,7 @@ Namespace BrightIdeasSoftware
         End Sub
     End Class
 
-    ' Keys and images alternate; a missing aspect looks up the key "".
+    ' Keys and images alternate; a missing aspect looks up the key "", an unmapped one shows its text.
     Public Class MappedImageRenderer
         Inherits BaseRenderer
         Private ReadOnly _map As New Hashtable
@@ -373,7 +373,7 @@ Namespace BrightIdeasSoftware
         End Sub
         Public Overrides Function GetImages(ByVal aspect As Object, ByVal olv As ObjectListView) As Image()
             Dim img = TryCast(_map(If(aspect, "")), Image)
-            Return If(img Is Nothing, New Image() {}, New Image() {img})
+            Return If(img Is Nothing, Nothing, New Image() {img})
         End Function
     End Class
 
