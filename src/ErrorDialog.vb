@@ -20,4 +20,18 @@ Partial Public Class ErrorDialog
         cmdCancel.Text = PodTools.PodSyncHelper.LangStrings(35)
         cmdRetry.Text = PodTools.PodSyncHelper.LangStrings(36)
     End Sub
+
+    Private Sub cmdRetry_Click(ByVal sender As Object, ByVal e As EventArgs)
+        PodTools.PodSyncHelper.RetrySearch = True
+        Me.Close()
+    End Sub
+
+    Private Sub cmdCancel_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Me.Close()
+    End Sub
+
+    ' Opens the help address that the main window's Help item opens.
+    Private Sub lblHelp_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs)
+        Process.Start(StringTable.StringLookup.GetString(47076))
+    End Sub
 End Class

@@ -149,7 +149,7 @@ Partial Public Class frmStart
     End Sub
 
     Private Function GetFirstRunForm(ByVal forms As My.MyProject.MyForms) As Form
-        Return forms.frmSettingsWizard
+        Return forms.frmLanguage
     End Function
 
     Private Function GetSearchDevicesForm(ByVal forms As My.MyProject.MyForms) As Form

@@ -72,7 +72,7 @@ Partial Public Class frmStart
         ' pick one.
         PodSyncHelper.LanguageSetting = GetSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(1002), StringTable.StringLookup.GetString(1022), "")
         If PodSyncHelper.LanguageSetting = "" Then
-            My.Forms.frmSettingsWizard.ShowDialog()
+            My.Forms.frmLanguage.ShowDialog()
             Application.DoEvents()
             ' A selection matching none of these cases leaves SetLanguage uncalled, but
             ' ApplyLanguage still runs.

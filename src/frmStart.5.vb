@@ -521,7 +521,7 @@ Partial Public Class frmStart
                 PodSyncHelper.RetrySearch = False
                 ' RetrySearch is reset first, so closing the dialog without it being set
                 ' counts as no retry.
-                My.Forms.frmNoDevice.ShowDialog()
+                My.Forms.ErrorDialog.ShowDialog()
 
                 ' End stops the process at once: form closing events and the code after this
                 ' loop do not run.
