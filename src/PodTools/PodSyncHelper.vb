@@ -111,8 +111,8 @@ Module PodSyncHelper
     Public g_bAppClosing As Boolean = False
     Public g_bStartupBusy As Boolean = False
     Public g_iTunesPlaylist_DestinationGUID As String = ""
-    Public UpdateCheckKey As String = ""
-    Public AutoCheckForUpdates As Boolean = False
+    Public UpdateCheckKey As String = AppName
+    Public AutoCheckForUpdates As Boolean = True
     Public IsUpdateEntitled As Boolean = False
     ''' <summary>
     ''' The unregistered state: nothing in the program clears these.
