@@ -135,7 +135,7 @@ Module PodSyncHelper
     ''' and keeps the current table when there is no such file.
     ''' </summary>
     Public Function LoadLanguage(ByVal name As String) As Boolean
-        Dim sFile As String = System.IO.Path.Combine(System.IO.Path.Combine(Application.StartupPath, "Languages"), name & ".lng")
+        Dim sFile As String = System.IO.Path.Combine(System.IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Languages"), name & ".lng")
         If Not System.IO.File.Exists(sFile) Then Return False
         Dim table As String() = New String(259) {}
         For Each line As String In System.IO.File.ReadAllLines(sFile)
