@@ -23,7 +23,7 @@ Public Class FrmSearchDevices
 
         ' Polled every 500 ms; any stored value other than "Done", including a missing one, keeps
         ' the window open.
-        If GetSetting(AppName, Section, "SearchState", "") = "Done" Then
+        If GetSetting("AppName", "Section", "SearchState", "") = "Done" Then
             Me.Close()
             Return
         End If

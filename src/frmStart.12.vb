@@ -110,9 +110,9 @@ Partial Public Class frmStart
     End Sub
 
     ''' <summary>
-    ''' Every style handler follows the same order: apply the style, record it as CurrentStyle, call
-    ''' UpdateStyleMenu, save it, then repaint. All four calls must use the same lookup, or the
-    ''' applied, recorded and saved styles will disagree. Every handler saves under the same three
+    ''' Every language handler follows the same order: set the language, record it as CurrentStyle,
+    ''' call UpdateStyleMenu, save it, then repaint. All four calls must use the same lookup, or the
+    ''' set, recorded and saved languages will disagree. Every handler saves under the same three
     ''' keys, so the last choice replaces any earlier one.
     ''' </summary>
     Private Sub RunStartupSequence(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -120,7 +120,7 @@ Partial Public Class frmStart
         PodTools.PodSyncHelper.CurrentStyle = StringTable.StringLookup.GetString(2980)
         UpdateStyleMenu()
         SaveSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(26588), StringTable.StringLookup.GetString(1022), StringTable.StringLookup.GetString(2980))
-        ' Refresh repaints at once, so the new style is visible without waiting for the next
+        ' Refresh repaints at once, so the new language is visible without waiting for the next
         ' paint.
         Me.Refresh()
     End Sub

@@ -113,7 +113,7 @@ Partial Public Class frmStart
     ''' </summary>
     Private Function RatingAspectGetter(ByVal row As Object) As Object
         Dim keys() As String = {"", StringLookup.GetString(40108), StringLookup.GetString(40114), StringLookup.GetString(40122), StringLookup.GetString(40132), StringLookup.GetString(40144)}
-        Return keys(Math.Max(0, Math.Min(5, CInt(CType(row, Track).Rating.StarRating))))
+        Return keys(CInt(CType(row, Track).Rating.StarRating))
     End Function
 
     Private Function ArtistAspectGetter(ByVal row As Object) As Object

@@ -68,8 +68,8 @@ Partial Public Class frmStart
             PodLib.DebugLogger.LogUnhandledException(StringTable.StringLookup.GetString(39498))
         End If
 
-        ' An empty stored language means no language has been chosen yet, and the wizard runs to
-        ' pick one.
+        ' An empty stored language means no language has been chosen yet, and the language window
+        ' opens to pick one.
         PodSyncHelper.LanguageSetting = GetSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(1002), StringTable.StringLookup.GetString(1022), "")
         If PodSyncHelper.LanguageSetting = "" Then
             My.Forms.frmLanguage.ShowDialog()

@@ -570,7 +570,7 @@ Partial Class frmStart
         'timers, workers, styler
         '
         Me.updateSelectedTimer.Interval = 200
-        Me.tmrWeb.Interval = 3600000
+        Me.tmrWeb.Interval = 60000
         Me._convertWorker.WorkerSupportsCancellation = True
         Me._scanWorker.WorkerSupportsCancellation = True
         Me.BackgroundLoader.WorkerSupportsCancellation = True

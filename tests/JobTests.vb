@@ -247,13 +247,23 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J15_CheckForUpdatesReportsTheFailedRequest()
+    Public Sub J15_CheckForUpdatesNeedsAKeyThenReportsTheFailedRequest()
         Dim frm = Main()
-        ' The request goes to the hidden address, which is no address: the check reports the failure.
-        Assert.Equal("MessageBoxForm|iDump|" & G(48594) & "|OK", Dialogs(Sub() frm.mnuCheckForUpdate.PerformClick()).Single())
-        Assert.Equal(G(48548), frm.sBarStatus2.Text)
+        ' An unregistered copy has no update key: nothing is requested, the item only comes back.
+        Assert.Empty(Dialogs(Sub() frm.mnuCheckForUpdate.PerformClick()))
         Assert.True(frm.mnuCheckForUpdate.Enabled)
         Assert.False(frm.RefreshTimer.Enabled)
+        PodSyncHelper.UpdateCheckKey = "test key"
+        PodSyncHelper.AutoCheckForUpdates = True
+        Try
+            ' The request goes to the hidden address, which is no address: the check reports the failure.
+            Assert.Equal("MessageBoxForm|iDump|" & G(48594) & "|OK", Dialogs(Sub() frm.mnuCheckForUpdate.PerformClick()).Single())
+        Finally
+            PodSyncHelper.UpdateCheckKey = ""
+            PodSyncHelper.AutoCheckForUpdates = False
+        End Try
+        Assert.Equal(G(48548), frm.sBarStatus2.Text)
+        Assert.True(frm.mnuCheckForUpdate.Enabled)
     End Sub
 
     <Fact>

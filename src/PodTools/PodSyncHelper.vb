@@ -28,21 +28,21 @@ Module PodSyncHelper
     Public UnmountPod As Object = False
     Public IsUpdatingHostMode As Boolean = False
     Public ErrorReported As Boolean = False
-    Public DebugData As Boolean = False
+    Public DebugLogging As Boolean = False
     Public Frm_Start As Boolean = False
     Public QuickUpdate As Boolean = False
     Public TrackListLen As Long = 0
     Public IsFormatting As Object = Nothing
-    Public apaList As New List(Of PodLib.IPod)
+    Public Devices As New List(Of PodLib.IPod)
     Public strPreFPath As Object = Nothing
-    Public AppList As New List(Of PodLib.IPod)
+    Public WritableDevices As New List(Of PodLib.IPod)
     Public destiappList As New List(Of iDump.clsCBODestiPods)
-    Public CBTrackToPodList As New List(Of PodLib.Parsers.iTunesDB.Track)
-    Public iPodLarge As New List(Of String)
+    Public CopyList As New List(Of PodLib.Parsers.iTunesDB.Track)
+    Public FirewireIds As New List(Of String)
     ''' <summary>
     ''' VB array bounds are inclusive, so this holds 301 slots, indices 0 through 300.
     ''' </summary>
-    Public fsOutput As Object = New Object(300) {}
+    Public LangStrings As Object = New Object(300) {}
     Public AppPath As Object
     Public strMountPoint2 As Object
     Public Conf2 As Object
@@ -62,10 +62,6 @@ Module PodSyncHelper
     Public JustBooted As Boolean = True
 
 #Region " Shared state "
-    ''' <summary>
-    ''' The language table, indexed as the forms read it; InitializeDefaults loads the English one.
-    ''' </summary>
-    Public LangStrings As String() = New String(259) {}
     Public Curlang As String = ""
     Public LanguageSetting As String = ""
     Public LanguageCode As String = ""
@@ -76,15 +72,7 @@ Module PodSyncHelper
     Public CurrentDevice As Object = Nothing
     Public TargetDevice As Object = Nothing
     Public DeviceType As String = ""
-    Public Devices As New List(Of PodLib.IPod)
-    Public WritableDevices As New List(Of PodLib.IPod)
-    Public FirewireIds As New List(Of String)
     Public CachedItems As New List(Of Object)
-    ''' <summary>
-    ''' The checked songs that CopyFiles hands to FrmCopy.
-    ''' </summary>
-    Public CopyList As New List(Of PodLib.Parsers.iTunesDB.Track)
-    Public DebugLogging As Boolean = False
     Public bEnableDebug As Boolean = False
     Public VerboseLogging As Boolean = False
     Public LogStartup As Boolean = False
@@ -111,8 +99,8 @@ Module PodSyncHelper
     Public g_bAppClosing As Boolean = False
     Public g_bStartupBusy As Boolean = False
     Public g_iTunesPlaylist_DestinationGUID As String = ""
-    Public UpdateCheckKey As String = AppName
-    Public AutoCheckForUpdates As Boolean = True
+    Public UpdateCheckKey As String = ""
+    Public AutoCheckForUpdates As Boolean = False
     Public IsUpdateEntitled As Boolean = False
     ''' <summary>
     ''' The unregistered state: nothing in the program clears these.
@@ -137,7 +125,7 @@ Module PodSyncHelper
     Public Function LoadLanguage(ByVal name As String) As Boolean
         Dim sFile As String = System.IO.Path.Combine(System.IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Languages"), name & ".lng")
         If Not System.IO.File.Exists(sFile) Then Return False
-        Dim table As String() = New String(259) {}
+        Dim table As Object() = New Object(300) {}
         For Each line As String In System.IO.File.ReadAllLines(sFile)
             Dim eq As Integer = line.IndexOf("="c)
             If eq > 0 Then table(CInt(line.Substring(0, eq))) = line.Substring(eq + 1)
