@@ -140,6 +140,28 @@ Public Module Harness
         Tick(frm)
     End Sub
 
+    ''' <summary>Double-clicks the row's text through the list's own mouse handling.</summary>
+    Public Sub DoubleClickRow(ByVal olv As ListView, ByVal row As Integer)
+        Dim r = olv.Items(row).GetBounds(ItemBoundsPortion.Label)
+        For clicks = 1 To 2
+            Click(olv, New Drawing.Point(r.X + r.Width \ 2, r.Y + r.Height \ 2), clicks)
+        Next
+    End Sub
+
+    Public Sub ClickCheckBox(ByVal olv As ListView, ByVal row As Integer)
+        Dim r = olv.Items(row).GetBounds(ItemBoundsPortion.Icon)
+        Click(olv, New Drawing.Point(r.X - 8, r.Y + r.Height \ 2), 1)
+    End Sub
+
+    ' Mono's ListView takes the mouse on a child control that holds its rows.
+    Private Sub Click(ByVal olv As ListView, ByVal at As Drawing.Point, ByVal clicks As Integer)
+        Dim rows = GetType(ListView).GetField("item_control", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(olv)
+        Dim e As New MouseEventArgs(MouseButtons.Left, clicks, at.X, at.Y, 0)
+        CallPrivate(rows, "OnMouseDown", e)
+        CallPrivate(rows, "OnMouseUp", e)
+        Application.DoEvents()
+    End Sub
+
     Public LastCopy As iDump.FrmCopy
 
     ''' <summary>For Dialogs: the copy window may close once its run is over, any other window at once.</summary>

@@ -82,8 +82,9 @@ Public Class JobTests
     <Fact>
     Public Sub J05_SearchFiltersAndClearShowsAll()
         Dim frm = Main()
-        frm.txtSearch.Text = "harbor"
-        Assert.Equal({"Harbor Lights", "Harbor Lights"}, frm.olvSongs.Items.Cast(Of ListViewItem)().Select(Function(i) DirectCast(i.Tag, PodLib.Parsers.iTunesDB.Track).Album))
+        ' An artist's name: that column is drawn with images, and its text is searched all the same.
+        frm.txtSearch.Text = "paper"
+        Assert.Equal({"Paper Lanterns", "Paper Lanterns"}, frm.olvSongs.Items.Cast(Of ListViewItem)().Select(Function(i) DirectCast(i.Tag, PodLib.Parsers.iTunesDB.Track).Artist))
         Assert.Equal(G(46540), frm.sBarStatus2.Text)
         CallPrivate(CallPrivate(frm, "get_ButClearSearch"), "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0))
         Assert.Equal("", frm.txtSearch.Text)
@@ -103,9 +104,16 @@ Public Class JobTests
         Assert.Equal(1, frm.olvSongs.CheckedObjects.Count)
         frm.ToolStripMenuItem32.PerformClick()
         Assert.Equal(5, frm.olvSongs.CheckedObjects.Count)
-        CallPrivate(frm.olvSongs, "OnDoubleClick", EventArgs.Empty)
+        frm.ToolStripMenuItem33.PerformClick()
+        Tick(frm)
+        DoubleClickRow(frm.olvSongs, 0)
+        Assert.True(frm.olvSongs.Items(0).Checked)
+        Tick(frm)
+        Assert.Equal(L(39) & G(24794) & "1", frm.sBarSelected2.Text)
+        Assert.True(frm.cmdCopy.Enabled)
+        DoubleClickRow(frm.olvSongs, 0)
         Assert.False(frm.olvSongs.Items(0).Checked)
-        CallPrivate(frm.olvSongs, "OnDoubleClick", EventArgs.Empty)
+        ClickCheckBox(frm.olvSongs, 0)
         Assert.True(frm.olvSongs.Items(0).Checked)
         frm.ToolStripMenuItem33.PerformClick()
         Tick(frm)

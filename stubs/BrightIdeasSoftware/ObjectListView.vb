@@ -88,8 +88,34 @@ Namespace BrightIdeasSoftware
             Return it
         End Function
 
+        ' The ListView itself toggles a check box on a double-click; here a double-click leaves the
+        ' checks to the program's own DoubleClick handler.
+        Private _doubleClick As Boolean
+
+        Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
+            _doubleClick = e.Clicks > 1
+            MyBase.OnMouseDown(e)
+        End Sub
+
+        Protected Overrides Sub OnDoubleClick(ByVal e As EventArgs)
+            _doubleClick = False
+            MyBase.OnDoubleClick(e)
+        End Sub
+
+        Protected Overrides Sub OnMouseUp(ByVal e As MouseEventArgs)
+            _doubleClick = False
+            MyBase.OnMouseUp(e)
+        End Sub
+
         Protected Overrides Sub OnItemChecked(ByVal e As ItemCheckedEventArgs)
             If _building Then Return
+            If _doubleClick Then
+                ' The check is set back unseen, as rows being built are.
+                _building = True
+                e.Item.Checked = Not e.Item.Checked
+                _building = False
+                Return
+            End If
             If e.Item.Tag IsNot Nothing Then
                 If e.Item.Checked Then _checked.Add(e.Item.Tag) Else _checked.Remove(e.Item.Tag)
             End If
@@ -393,7 +419,7 @@ Namespace BrightIdeasSoftware
         End Function
     End Class
 
-    ' Matches a model when one of the list's text columns holds the text (contains, prefix or regex).
+    ' Matches a model when one of the list's columns holds the text (contains, prefix or regex).
     Public Class TextMatchFilter
         Implements IModelFilter
         Private ReadOnly _olv As ObjectListView, _text As String, _kind As Integer
@@ -421,7 +447,6 @@ Namespace BrightIdeasSoftware
 
         Public Function Filter(ByVal modelObject As Object) As Boolean Implements IModelFilter.Filter
             For Each c In _olv.Columns.OfType(Of OLVColumn)()
-                If c.Renderer IsNot Nothing AndAlso Not TypeOf c.Renderer Is HighlightTextRenderer Then Continue For
                 Dim s = c.GetStringValue(modelObject)
                 Select Case _kind
                     Case 0 : If s.IndexOf(_text, StringComparison.CurrentCultureIgnoreCase) >= 0 Then Return True
