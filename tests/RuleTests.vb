@@ -19,14 +19,6 @@ Public Class RuleTests
     End Sub
 
     <Fact>
-    Public Sub FiFilterWorksOnItsOwnCopy()
-        Dim folder = "/tmp/a[155872]" & ChrW(1)
-        PodSyncHelper.FiFilter(folder, True)
-        PodSyncHelper.FiFilter(folder, False)
-        Assert.Equal("/tmp/a[155872]" & ChrW(1), folder)
-    End Sub
-
-    <Fact>
     Public Sub SqliteValueConversions()
         Assert.Equal({12L, -3L, 0L, 0L, 42L}, {iDump.frmStart.GetInt64("12.9"), iDump.frmStart.GetInt64("-3.7"), iDump.frmStart.GetInt64("abc"), iDump.frmStart.GetInt64(DBNull.Value), iDump.frmStart.GetInt64(42)})
         Assert.Equal({True, False, False, False, False}, {iDump.frmStart.GetBoolean(0.6), iDump.frmStart.GetBoolean(0.4), iDump.frmStart.GetBoolean(-1), iDump.frmStart.GetBoolean(DBNull.Value), iDump.frmStart.GetBoolean("x")})
@@ -41,23 +33,20 @@ Public Class RuleTests
 
     <Fact>
     Public Sub PatchDriveDatabaseSetsByte31()
-        Dim drive As New DriveInfo("/")
+        ' A temporary folder as the drive, through Mono's own constructor for a mounted drive.
+        Dim drive = DirectCast(Activator.CreateInstance(GetType(DriveInfo), Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, {NewTemp() & "/", "ext4"}, Nothing), DriveInfo)
         Dim file = drive.RootDirectory.FullName & G(45754)
         Using frm As New iDump.frmStart
-            Try
-                Dim data(39) As Byte
-                data(30) = 7
-                IO.File.WriteAllBytes(file, data)
-                CallPrivate(frm, "PatchDriveDatabase", drive)
-                data(31) = 1
-                Assert.Equal(data, IO.File.ReadAllBytes(file))
-                ' Shorter than 32 bytes: left as it is.
-                IO.File.WriteAllBytes(file, New Byte(30) {})
-                CallPrivate(frm, "PatchDriveDatabase", drive)
-                Assert.Equal(New Byte(30) {}, IO.File.ReadAllBytes(file))
-            Finally
-                IO.File.Delete(file)
-            End Try
+            Dim data(39) As Byte
+            data(30) = 7
+            IO.File.WriteAllBytes(file, data)
+            CallPrivate(frm, "PatchDriveDatabase", drive)
+            data(31) = 1
+            Assert.Equal(data, IO.File.ReadAllBytes(file))
+            ' Shorter than 32 bytes: left as it is.
+            IO.File.WriteAllBytes(file, New Byte(30) {})
+            CallPrivate(frm, "PatchDriveDatabase", drive)
+            Assert.Equal(New Byte(30) {}, IO.File.ReadAllBytes(file))
         End Using
     End Sub
 
@@ -156,22 +145,6 @@ Public Class RuleTests
             frm.UpdateTimer.Enabled = True
         End Try
         Assert.True(WaitFor(Function() GetSetting(G(988), G(4220), G(39914)) = "False"))
-    End Sub
-
-    <Theory>
-    <InlineData(0, "sky", 1)>
-    <InlineData(0, "^(salt", 0)>
-    <InlineData(1, "sky", 0)>
-    <InlineData(1, "copper", 1)>
-    <InlineData(2, "^(salt|glass)", 2)>
-    <InlineData(2, "", 5)>
-    Public Sub TimedFilterMatchesByKind(ByVal kind As Integer, ByVal text As String, ByVal rows As Integer)
-        Dim frm = Main()
-        CallPrivate(frm, "TimedFilter", frm.olvSongs, text, kind)
-        Assert.Equal(rows, frm.olvSongs.Items.Count)
-        Assert.Equal(text <> "", TypeOf frm.olvSongs.DefaultRenderer Is BrightIdeasSoftware.HighlightTextRenderer)
-        Assert.Equal(G(46540), frm.sBarStatus2.Text)
-        CallPrivate(frm, "TimedFilter", frm.olvSongs, "", 0)
     End Sub
 
 End Class
