@@ -292,6 +292,7 @@ Partial Public Class FrmCopy
                 End Try
 2740:               If PodSyncHelper.DebugMode Then DebugLogger.LogUnhandledException(StringLookup.GetString(21430) & song.Title)
 2750:               copied = False
+                destPath = ""
 2760:               Dim tempFileToDelete As String = ""
 2780:               trackIndex = trackIndex + 1
 2790:               separatorPos = 0
@@ -323,7 +324,7 @@ Partial Public Class FrmCopy
                         End If
 3080:                       Try
 3090:                           If song.Artist = "" And song.Album = "" Then
-3100:                               destPath = PodSyncHelper.LangStrings(66) & StringLookup.GetString(462) & PodSyncHelper.ShortenedString(song.Title, False, True) & devicePathTail
+3100:                               destPath = PodSyncHelper.LangStrings(66) & StringLookup.GetString(462) & PodSyncHelper.ShortenedString(song.Title, False, True)
 3110:                           Else
 3130:                               If InStr(frmStart.txtOutPutFormat.Text, StringLookup.GetString(21826), CompareMethod.Text) = 0 Then
 3140:                                   frmStart.txtOutPutFormat.Text = Trim(frmStart.txtOutPutFormat.Text) & StringLookup.GetString(21834)
@@ -439,6 +440,7 @@ Partial Public Class FrmCopy
 4130:                                           errorForm.StartPosition = FormStartPosition.CenterParent
 4140:                                           errorForm.txtRename.Text = Path.GetFileName(destPath)
 4150:                                           errorForm.ShowDialog()
+                                            errorForm.Dispose()
 4160:                                           Application.DoEvents()
 4170:                                       Case 1
 4180:                                           deleteExisting = True
@@ -566,7 +568,7 @@ Partial Public Class FrmCopy
 5000:                       End If
 5010:                       If doCopy Then
 5020:                           If PodSyncHelper.DebugMode Then DebugLogger.LogUnhandledException(StringLookup.GetString(22746))
-5030:                           _cddbLookupSucceeded = False
+5030:                           _cddbLookupFailed = False
 5040:                           Dim tempSource As String = ""
 5050:                           tempSource = PodSyncHelper.NewTempFileName() & Path.GetExtension(song.FilePath)
 5060:                           If PodSyncHelper.DebugMode Then DebugLogger.LogUnhandledException(StringLookup.GetString(22784) & tempSource)
@@ -611,17 +613,20 @@ Partial Public Class FrmCopy
                                         ' StartFromFile takes the output path first and the
                                         ' input second: the device copy in tempSource is read,
                                         ' and the encoded file is written straight to
-                                        ' destPath. A failure code jumps to label 5560. That
-                                        ' label stops the track only when LastError is
-                                        ' ERR_ENCODER_NOT_AVAILABLE; any other code falls
-                                        ' through to 5610, where the track is marked as
-                                        ' copied. After a successful start, the loop below
+                                        ' destPath. A failure code stops the track: any code
+                                        ' but ERR_ENCODER_NOT_AVAILABLE is listed at once, and
+                                        ' that one is reported at label 5560. After a
+                                        ' successful start, the loop below
                                         ' keeps pumping the message queue until _hasError
                                         ' turns True. It then runs 100 rounds of Pause(10)
                                         ' before copied is set.
                                         If PodSyncHelper.DebugMode Then DebugLogger.LogUnhandledException(StringLookup.GetString(23230) & tempSource & StringLookup.GetString(23270) & destPath)
 5370:                                       If audioSoundRecorder1.StartFromFile(destPath, tempSource) <> AudioSoundRecorder.enumErrorCodes.ERR_NOERROR Then
 5380:                                           If PodSyncHelper.DebugMode Then DebugLogger.LogUnhandledException(StringLookup.GetString(23282) & audioSoundRecorder1.LastError.ToString())
+                                            If audioSoundRecorder1.LastError <> AudioSoundRecorder.enumErrorCodes.ERR_ENCODER_NOT_AVAILABLE Then
+                                                lstErrors.Items.Add(StringLookup.GetString(23444) & audioSoundRecorder1.LastError.ToString())
+                                                GoTo 7500
+                                            End If
 5400:                                           GoTo 5560
                                         End If
 5420:                                       Do While Not _hasError
@@ -704,15 +709,17 @@ Partial Public Class FrmCopy
 5910:                                           Catch ex As Exception
 5920:                                               If PodSyncHelper.DebugMode Then DebugLogger.LogUnhandledException(StringLookup.GetString(23850) & ex.Message)
 5930:                                           End Try
+                                            coverImage.Dispose()
 5940:                                       Else
 5950:                                           lblCurrentFile.Text = CStr(PodSyncHelper.LangStrings(247) & Strings.Left(song.Title, 90) & StringLookup.GetString(23904))
 5960:                                           Application.DoEvents()
+                                            _coverPicturePath = ""
 5970:                                           If Trim(_coverPicturePath) = "" And PodSyncHelper.CoverLookupEnabled Then _coverPicturePath = audioDjStudio1.CdAlbumCoverFileGetSync(song.Artist, song.Album, "", AudioDjStudio.enumCdCoverSizes.CD_COVER_SIZE_MEDIUM)
 5980:                                           Dim newCoverPath As String = GetTempDirectory() & StringLookup.GetString(23690) & artistName & StringLookup.GetString(23690) & albumName & StringLookup.GetString(23696)
 5990:                                           If Trim(_coverPicturePath) <> "" Then
 6000:                                               If File.Exists(_coverPicturePath) And PodSyncHelper.GetFileSize(_coverPicturePath) > 0 Then
 6010:                                                   If PodSyncHelper.DebugMode Then DebugLogger.LogUnhandledException(StringLookup.GetString(23932))
-6020:                                                   _cddbLookupSucceeded = False
+6020:                                                   _cddbLookupFailed = False
 6030:                                                   PrintDebug(StringLookup.GetString(24050) & PodSyncHelper.GetFileSize(_coverPicturePath))
 6040:                                                   Try
 6050:                                                       newCoverPath = newCoverPath & StringLookup.GetString(23696)
@@ -726,7 +733,7 @@ Partial Public Class FrmCopy
 6130:                                                   newCoverPath = ""
 6140:                                               Else
 6150:                                                   If PodSyncHelper.DebugMode Then DebugLogger.LogUnhandledException(StringLookup.GetString(24184))
-6160:                                                   _cddbLookupSucceeded = True
+6160:                                                   _cddbLookupFailed = True
 6170:                                               End If
 6180:                                           End If
 6190:                                       End If
@@ -736,11 +743,12 @@ Partial Public Class FrmCopy
 6230:                                           Dim altCoverPath As String = GetTempDirectory() & StringLookup.GetString(23690) & artistName & StringLookup.GetString(23690) & albumName & StringLookup.GetString(23696)
 6240:                                           lblCurrentFile.Text = CStr(PodSyncHelper.LangStrings(247) & Strings.Left(song.Title, 90) & StringLookup.GetString(23904))
 6250:                                           Application.DoEvents()
+                                            _coverPicturePath = ""
 6260:                                           If Trim(_coverPicturePath) = "" And PodSyncHelper.CoverLookupEnabled Then _coverPicturePath = audioDjStudio1.CdAlbumCoverFileGetSync(song.Artist, song.Album, "", AudioDjStudio.enumCdCoverSizes.CD_COVER_SIZE_MEDIUM)
 6270:                                           If Trim(_coverPicturePath) <> "" Then
 6280:                                               If PodSyncHelper.DebugMode Then DebugLogger.LogUnhandledException(StringLookup.GetString(24222))
 6290:                                               If File.Exists(_coverPicturePath) And PodSyncHelper.GetFileSize(_coverPicturePath) > 0 Then
-6300:                                                   _cddbLookupSucceeded = False
+6300:                                                   _cddbLookupFailed = False
 6310:                                                   PrintDebug(StringLookup.GetString(24050) & PodSyncHelper.GetFileSize(_coverPicturePath))
 6320:                                                   Try
 6330:                                                       altCoverPath = altCoverPath & StringLookup.GetString(23696)
@@ -754,7 +762,7 @@ Partial Public Class FrmCopy
 6410:                                                   altCoverPath = ""
 6420:                                               Else
 6430:                                                   If PodSyncHelper.DebugMode Then DebugLogger.LogUnhandledException(StringLookup.GetString(24184))
-6440:                                                   _cddbLookupSucceeded = True
+6440:                                                   _cddbLookupFailed = True
 6450:                                               End If
 6460:                                           End If
 6470:                                           bestArtIndex = 0

@@ -68,7 +68,7 @@ Partial Public Class FrmCopy
     Private Sub OnCddbInfoReceived(ByVal sender As Object, ByVal e As AudioSoundRecorder.CddbInfoEventArgs)
 
         If Not e.bSuccess Then
-            _cddbLookupSucceeded = True
+            _cddbLookupFailed = True
         End If
 
     End Sub

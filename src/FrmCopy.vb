@@ -18,7 +18,7 @@ Partial Public Class FrmCopy
     ''' </summary>
     Private _fileItems(200) As Object
     Private _coverFetched As Boolean
-    Private _cddbLookupSucceeded As Boolean
+    Private _cddbLookupFailed As Boolean
     Private _isRunning As Boolean
     Private _hasError As Boolean
 

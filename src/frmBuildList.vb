@@ -19,9 +19,6 @@ Public Class frmBuildList
     Private Sub frmBuildList_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Me.Text = CStr(CType(PodTools.PodSyncHelper.LangStrings, Object())(160))
-        ' DoWork sets ProgressBar1.Value and calls Close from the worker thread, which this check
-        ' would otherwise reject.
-        Control.CheckForIllegalCrossThreadCalls = False
         tmrMonitor.Enabled = True
         For lngCount As Long = 1 To 1000
             Application.DoEvents()
@@ -49,7 +46,8 @@ Public Class frmBuildList
         Dim lngPos As Long = 0
         Do Until DoClose = True
 
-            ProgressBar1.Value = CInt(lngPos)
+            ' The worker sets the bar and closes the window through the window's own thread.
+            Me.Invoke(New MethodInvoker(Sub() ProgressBar1.Value = CInt(lngPos)))
             lngPos += 1
 
             ' Keeps the value in 0 to 100, the bar's default range; assigning 101 would throw.
@@ -60,6 +58,6 @@ Public Class frmBuildList
             System.Threading.Thread.Sleep(100)
         Loop
 
-        Me.Close()
+        Me.Invoke(New MethodInvoker(AddressOf Me.Close))
     End Sub
 End Class

@@ -226,6 +226,7 @@ Partial Public Class frmStart
                 Dim UpdateReader As New StreamReader(UpdateResponse.GetResponseStream())
 
                 RecentlyUpdatedVersion = UpdateReader.ReadToEnd()
+                UpdateResponse.Close()
 
                 Dim OlderVersion As String = Trim(Application.ProductVersion)
 

@@ -104,8 +104,8 @@ Partial Public Class frmStart
 
             '2. Check if a phone is connected
             Try
-                ' Only IPodNotFoundException is caught for this block, so any other exception
-                ' from the phone step leaves this method. The phone is opened read-only,
+                ' Any failure of the phone step, such as a phone with no playlists, leaves it
+                ' unfound and the drive search goes on. The phone is opened read-only,
                 ' unlike the drives below.
                 PodSyncHelper.CurrentDevice = IPod.GetConnectedIPhone(IPodLoadAction.ReadOnly)
 
@@ -151,11 +151,12 @@ Partial Public Class frmStart
                     ' database written after that delete.
                     If File.Exists(databasePath) Then
 
+                        Dim con As SQLiteConnection = Nothing
                         Try
 
                             '1. Load and connect Sqlite database
                             Dim sqlCmd As String = "SELECT * FROM tempTrackInfo"
-                            Dim con As New SQLiteConnection("Data Source=" & databasePath)
+                            con = New SQLiteConnection("Data Source=" & databasePath)
                             con.Open()
 
                             Dim cmd As SQLiteCommand = New SQLiteCommand(con)
@@ -288,6 +289,9 @@ Partial Public Class frmStart
 
                         Catch ex As Exception
 
+                        Finally
+                            ' Closes the database on every path, also when no row was read.
+                            If con IsNot Nothing Then con.Close()
                         End Try
 
                     End If
@@ -298,7 +302,7 @@ Partial Public Class frmStart
                 ' present or read.
                 DirectCast(PodSyncHelper.CurrentDevice, IPod).HasMediaLibrarySqlite = False
 
-            Catch ex As IPodNotFoundException
+            Catch ex As Exception
 
                 DebugLogger.LogUnhandledException(ex.ToString)
 
@@ -340,7 +344,7 @@ Partial Public Class frmStart
                             End Try
 
                             Try
-                                File.Create(UCase(w.Name) & StringLookup.GetString(44140))
+                                File.Create(UCase(w.Name) & StringLookup.GetString(44140)).Close()
                             Catch ex As Exception
                                 If InStr(ex.ToString, StringLookup.GetString(44204), CompareMethod.Text) > 0 Then
                                     MsgBox(StringLookup.GetString(44276), MsgBoxStyle.OkOnly)
@@ -489,9 +493,7 @@ Partial Public Class frmStart
                     logCounter += 1
 
                     If p.IsMaster Then
-                        ' The text comes from playlist 0 of the first device. That is the
-                        ' master found here only when the master is first in the list.
-                        Me.cboiDevices.Text = PodSyncHelper.Devices(0).Playlists(0).Name
+                        Me.cboiDevices.Text = p.Name
                         Me.cboPlaylists.Text = StringLookup.GetString(44940)
                         Exit For
                     End If

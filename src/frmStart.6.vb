@@ -38,8 +38,8 @@ Partial Public Class frmStart
 			DebugLogger.LogUnhandledException(StringTable.StringLookup.GetString(45690))
 		End If
 
+		Dim fs As FileStream = Nothing
 		Try
-			Dim fs As FileStream = Nothing
 			Dim iTunesDb As String = CStr(Get_IPod_FullPath(drive))
 
 			fs = New FileStream(iTunesDb & StringTable.StringLookup.GetString(45754), FileMode.Open, FileAccess.ReadWrite)
@@ -79,6 +79,8 @@ Partial Public Class frmStart
 
 		Catch ex As Exception
 			Debug.Print(ex.Message)
+		Finally
+			If fs IsNot Nothing Then fs.Close()
 		End Try
 
 		If PodSyncHelper.DebugMode Then

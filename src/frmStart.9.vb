@@ -45,7 +45,7 @@ Partial Public Class frmStart
                     bResult = olvSongs.Items.Count > 0
                     If bResult = True Then
                         sBarSongs2.Text = CStr(CType(PodTools.PodSyncHelper.LangStrings, Object())(42) & StringTable.StringLookup.GetString(24794) & CType(PodTools.PodSyncHelper.CurrentDevice, PodLib.IPod).Playlists(0).TrackCount)
-                        olvSongs.SelectedIndex = 1
+                        olvSongs.SelectedIndex = 0
                     End If
                 Catch ex As Exception
                 End Try

@@ -51,6 +51,18 @@ Public Class JobTests
             Assert.Equal(L(42) & G(24794) & "3", frm.sBarSongs2.Text)
             Assert.True(frm.olvSongs.Enabled AndAlso frm.txtSearch.Enabled)
             Assert.Equal("False", GetSetting(G(988), G(4220), G(39914)))
+            ' A phone with no playlists is not taken: the no-player window opens and Retry finds the next one.
+            Dim empty = NewTemp("Empty")
+            Directory.CreateDirectory(Path.Combine(empty, "iPod_Control", "iTunes"))
+            ITunesDbWriter.WriteITunesDb(Path.Combine(empty, "iPod_Control", "iTunes", "iTunesDB"), {}, {})
+            Dim shown = Dialogs(Sub() LoadPlayer(frm, empty),
+                                Function(f)
+                                    Environment.SetEnvironmentVariable("PODLIB_PHONE_DIR", SamplePlayer)
+                                    DirectCast(f, iDump.ErrorDialog).cmdRetry.PerformClick()
+                                    Return False
+                                End Function)
+            Assert.StartsWith("ErrorDialog|", shown.Single())
+            Assert.Equal(5, frm.olvSongs.Items.Count)
         Finally
             LoadPlayer(frm, SamplePlayer)
         End Try
@@ -342,6 +354,15 @@ Public Class JobTests
         Finally
             LoadPlayer(frm, SamplePlayer)
         End Try
+        ' Once the wait window is up, its worker steps the bar and closes it through the window's thread.
+        SaveSetting(G(988), G(4220), G(4236), "False")
+        Dim wait As New iDump.frmBuildList, offThread As Integer = 0
+        wait.Show()
+        AddHandler wait.ProgressBar1.Invalidated, Sub() If wait.ProgressBar1.InvokeRequired Then offThread += 1
+        Assert.True(WaitFor(Function() wait.ProgressBar1.Value >= 3))
+        SaveSetting(G(988), G(4220), G(4236), "True")
+        Assert.True(WaitFor(Function() wait.IsDisposed))
+        Assert.Equal(0, offThread)
         SaveSetting(AppName, Section, RegFrmClosing, "False")
         Dim shown = Dialogs(Sub() CallPrivate(frm, "OpenMultiSelectDialog", frm.BackgroundLoader, New ComponentModel.DoWorkEventArgs(Nothing)),
                             Function(f)
