@@ -1,4 +1,0 @@
-Partial Class FrmCopy
-    Inherits System.Windows.Forms.Form
-
-End Class
