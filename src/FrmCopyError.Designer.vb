@@ -96,7 +96,7 @@ Partial Class FrmCopyError
         '
         'PictureBox1
         '
-        Me.PictureBox1.Image = CType(ImageResources.HostInfo.GetImage(), System.Drawing.Image)
+        Me.PictureBox1.Image = ImageResources.FormPictures.GetCopyErrorImage()
         Me.PictureBox1.Location = New System.Drawing.Point(12, 12)
         Me.PictureBox1.Name = "PictureBox1"
         Me.PictureBox1.Size = New System.Drawing.Size(48, 48)

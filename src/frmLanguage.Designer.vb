@@ -38,7 +38,7 @@ Partial Class frmLanguage
         'cmdSpanish
         '
         Me.cmdSpanish.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.cmdSpanish.Image = CType(Global.ImageResources.HostInfo.GetSpanishImage(), System.Drawing.Image)
+        Me.cmdSpanish.Image = Global.ImageResources.FormPictures.GetSpanishImage()
         Me.cmdSpanish.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.cmdSpanish.Location = New System.Drawing.Point(14, 82)
         Me.cmdSpanish.Name = "cmdSpanish"
@@ -50,7 +50,7 @@ Partial Class frmLanguage
         'cmdGerman
         '
         Me.cmdGerman.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.cmdGerman.Image = CType(Global.ImageResources.HostInfo.GetGermanImage(), System.Drawing.Image)
+        Me.cmdGerman.Image = Global.ImageResources.FormPictures.GetGermanImage()
         Me.cmdGerman.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.cmdGerman.Location = New System.Drawing.Point(14, 47)
         Me.cmdGerman.Name = "cmdGerman"
@@ -62,7 +62,7 @@ Partial Class frmLanguage
         'cmdEng
         '
         Me.cmdEng.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.cmdEng.Image = CType(Global.ImageResources.HostInfo.GetEnglishImage(), System.Drawing.Image)
+        Me.cmdEng.Image = Global.ImageResources.FormPictures.GetEnglishImage()
         Me.cmdEng.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.cmdEng.Location = New System.Drawing.Point(14, 12)
         Me.cmdEng.Name = "cmdEng"
@@ -74,7 +74,7 @@ Partial Class frmLanguage
         'cmdFrench
         '
         Me.cmdFrench.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.cmdFrench.Image = CType(Global.ImageResources.HostInfo.GetFrenchImage(), System.Drawing.Image)
+        Me.cmdFrench.Image = Global.ImageResources.FormPictures.GetFrenchImage()
         Me.cmdFrench.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.cmdFrench.Location = New System.Drawing.Point(14, 117)
         Me.cmdFrench.Name = "cmdFrench"

@@ -21,7 +21,7 @@ Public Class frmLanguage
         SaveSetting("iDump", "Settings", "Language", PodSyncHelper.Curlang)
         Me.Close()
     End Sub
-    Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdGerman.Click
+    Private Sub cmdGerman_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdGerman.Click
         ' German is stored as "Deutsch", unlike the English names that the other buttons store.
         PodSyncHelper.Curlang = "Deutsch"
         SaveSetting("iDump", "Settings", "Language", PodSyncHelper.Curlang)
@@ -32,7 +32,7 @@ Public Class frmLanguage
         SaveSetting("iDump", "Settings", "Language", PodSyncHelper.Curlang)
         Me.Close()
     End Sub
-    Private Sub MacButton1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdFrench.Click
+    Private Sub cmdFrench_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdFrench.Click
         PodSyncHelper.Curlang = "French"
         SaveSetting("iDump", "Settings", "Language", PodSyncHelper.Curlang)
         Me.Close()

@@ -120,11 +120,11 @@ Partial Public Class frmStart
         Return CType(row, Track).Artist
     End Function
 
-    Private Sub FastFrenchFry(ByVal olv As ListView)
+    Private Sub RefreshSongList(ByVal olv As ListView)
         olv.Refresh()
     End Sub
 
-    Private Sub Argghhh(ByVal percent As Integer)
+    Private Sub SetProgress(ByVal percent As Integer)
         sBarProgress2.Value = percent
     End Sub
 
@@ -132,19 +132,19 @@ Partial Public Class frmStart
 
 #Region "Workers and windows"
 
-    Private Function GetPrimaryWorker() As BackgroundWorker
-        Return _convertWorker
+    Private Function GetBuildListWorker() As BackgroundWorker
+        Return _buildListWorker
     End Function
 
-    Private Function GetSecondaryWorker() As BackgroundWorker
+    Private Function GetScanWorker() As BackgroundWorker
         Return _scanWorker
     End Function
 
-    Private Sub Transcoding(ByVal worker As BackgroundWorker)
+    Private Sub StartWorker(ByVal worker As BackgroundWorker)
         If Not worker.IsBusy Then worker.RunWorkerAsync()
     End Sub
 
-    Private Sub StopTranscoding(ByVal worker As BackgroundWorker)
+    Private Sub StopWorker(ByVal worker As BackgroundWorker)
         worker.CancelAsync()
     End Sub
 
@@ -168,7 +168,7 @@ Partial Public Class frmStart
         Return drive.RootDirectory.FullName
     End Function
 
-    Private Function bCount(ByVal length As Long) As Integer
+    Private Function ByteCount(ByVal length As Long) As Integer
         Return CInt(length)
     End Function
 

@@ -115,7 +115,7 @@ Partial Public Class frmStart
     ''' set, recorded and saved languages will disagree. Every handler saves under the same three
     ''' keys, so the last choice replaces any earlier one.
     ''' </summary>
-    Private Sub RunStartupSequence(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnEnglishClick(ByVal sender As Object, ByVal e As System.EventArgs)
         SetLanguage(StringTable.StringLookup.GetString(2980))
         PodTools.PodSyncHelper.CurrentStyle = StringTable.StringLookup.GetString(2980)
         UpdateStyleMenu()
@@ -125,7 +125,7 @@ Partial Public Class frmStart
         Me.Refresh()
     End Sub
 
-    Private Sub RunAlternateStartupSequence(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnGermanClick(ByVal sender As Object, ByVal e As System.EventArgs)
         SetLanguage(StringTable.StringLookup.GetString(3224))
         PodTools.PodSyncHelper.CurrentStyle = StringTable.StringLookup.GetString(3224)
         UpdateStyleMenu()
@@ -133,7 +133,7 @@ Partial Public Class frmStart
         Me.Refresh()
     End Sub
 
-    Private Sub RunSecondaryStartupSequence(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnSpanishClick(ByVal sender As Object, ByVal e As System.EventArgs)
         SetLanguage(StringTable.StringLookup.GetString(2804))
         PodTools.PodSyncHelper.CurrentStyle = StringTable.StringLookup.GetString(2804)
         UpdateStyleMenu()
@@ -151,8 +151,8 @@ Partial Public Class frmStart
         CopyFiles()
     End Sub
 
-    Private Sub RunMainWorkflow(ByVal sender As Object, ByVal e As System.EventArgs)
-        ' This applies the same style value as RunStartupSequence.
+    Private Sub SelectEnglishLanguage(ByVal sender As Object, ByVal e As System.EventArgs)
+        ' This applies the same style value as OnEnglishClick.
         SetLanguage(StringTable.StringLookup.GetString(2980))
         PodTools.PodSyncHelper.CurrentStyle = StringTable.StringLookup.GetString(2980)
         UpdateStyleMenu()
@@ -160,8 +160,8 @@ Partial Public Class frmStart
         Me.Refresh()
     End Sub
 
-    Private Sub RunPlaybackWorkflow(ByVal sender As Object, ByVal e As System.EventArgs)
-        ' This applies the same style value as RunSecondaryStartupSequence.
+    Private Sub SelectSpanishLanguage(ByVal sender As Object, ByVal e As System.EventArgs)
+        ' This applies the same style value as OnSpanishClick.
         SetLanguage(StringTable.StringLookup.GetString(2804))
         PodTools.PodSyncHelper.CurrentStyle = StringTable.StringLookup.GetString(2804)
         UpdateStyleMenu()
@@ -169,8 +169,8 @@ Partial Public Class frmStart
         Me.Refresh()
     End Sub
 
-    Private Sub RunCheckedWorkflow(ByVal sender As Object, ByVal e As System.EventArgs)
-        ' This applies the same style value as RunAlternateStartupSequence.
+    Private Sub SelectGermanLanguage(ByVal sender As Object, ByVal e As System.EventArgs)
+        ' This applies the same style value as OnGermanClick.
         SetLanguage(StringTable.StringLookup.GetString(3224))
         PodTools.PodSyncHelper.CurrentStyle = StringTable.StringLookup.GetString(3224)
         UpdateStyleMenu()
@@ -178,7 +178,7 @@ Partial Public Class frmStart
         Me.Refresh()
     End Sub
 
-    Private Sub RunSchemeWorkflow(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnFrenchClick(ByVal sender As Object, ByVal e As System.EventArgs)
         SetLanguage(StringTable.StringLookup.GetString(1138))
         PodTools.PodSyncHelper.CurrentStyle = StringTable.StringLookup.GetString(1138)
         UpdateStyleMenu()
@@ -186,7 +186,7 @@ Partial Public Class frmStart
         Me.Refresh()
     End Sub
 
-    Private Sub RunSongToggleWorkflow(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnRussianClick(ByVal sender As Object, ByVal e As System.EventArgs)
         SetLanguage(StringTable.StringLookup.GetString(1042))
         PodTools.PodSyncHelper.CurrentStyle = StringTable.StringLookup.GetString(1042)
         UpdateStyleMenu()
@@ -194,7 +194,7 @@ Partial Public Class frmStart
         Me.Refresh()
     End Sub
 
-    Private Sub RunFinalizeWorkflow(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnChineseClick(ByVal sender As Object, ByVal e As System.EventArgs)
         SetLanguage(StringTable.StringLookup.GetString(1194))
         PodTools.PodSyncHelper.CurrentStyle = StringTable.StringLookup.GetString(1194)
         UpdateStyleMenu()
@@ -202,7 +202,7 @@ Partial Public Class frmStart
         Me.Refresh()
     End Sub
 
-    Private Sub RunCleanupWorkflow(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnJapaneseClick(ByVal sender As Object, ByVal e As System.EventArgs)
         SetLanguage(StringTable.StringLookup.GetString(1060))
         PodTools.PodSyncHelper.CurrentStyle = StringTable.StringLookup.GetString(1060)
         UpdateStyleMenu()
@@ -210,7 +210,7 @@ Partial Public Class frmStart
         Me.Refresh()
     End Sub
 
-    Private Sub ShowNoticeOne(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OpenFirstLink(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' Process.Start with a string hands it to the shell, which opens it with the default
         ' handler for that kind of target.
         Process.Start(StringTable.StringLookup.GetString(47076))
@@ -230,11 +230,11 @@ Partial Public Class frmStart
         RefreshTimer().Enabled = True
     End Sub
 
-    Private Sub ShowNoticeTwo(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OpenSecondLink(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Process.Start(StringTable.StringLookup.GetString(47162))
     End Sub
 
-    Private Sub ShowNoticeThree(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OpenThirdLink(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Process.Start(StringTable.StringLookup.GetString(47248))
     End Sub
 
@@ -249,7 +249,7 @@ Partial Public Class frmStart
         frmA.Dispose()
     End Sub
 
-    Private Sub HandleCloseRequest(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnReloadRequested(ByVal sender As System.Object, ByVal e As System.EventArgs)
         LoadIPodsAndLibrary()
     End Sub
 

@@ -48,7 +48,7 @@ Partial Public Class frmStart
                 ' This registry value is cleared before the search and written again when a
                 ' pass finds no device and when loading finishes.
                 SaveSetting(StringLookup.GetString(988), StringLookup.GetString(4220), StringLookup.GetString(27560), "")
-                Me.GetSecondaryWorker().CancelAsync()
+                Me.GetScanWorker().CancelAsync()
 
                 ' CancelAsync only requests cancellation. This waits about 1.5 seconds (100 ×
                 ' 15 ms) while pumping messages so the worker's completion can be handled,

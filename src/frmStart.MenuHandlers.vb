@@ -9,7 +9,7 @@ Partial Public Class frmStart
     ''' Nothing is copied here. The check marks are cleared and the timer from GetUpdateTimer is
     ''' enabled, so any copying must happen in that timer's handler.
     ''' </summary>
-    Private Sub OnCopyClick(ByVal e As Object, ByVal o As System.EventArgs)
+    Private Sub UncheckAllSongs(ByVal sender As Object, ByVal e As System.EventArgs)
         If olvSongs.SelectedIndices.Count <= 0 Then
             MsgBox(StringLookup.GetString(46634), MsgBoxStyle.OkOnly)
             Exit Sub
@@ -40,11 +40,11 @@ Partial Public Class frmStart
         End If
     End Sub
 
-    Private Sub OnReloadClick(ByVal e As Object, ByVal o As System.EventArgs)
+    Private Sub OnReloadClick(ByVal sender As Object, ByVal e As System.EventArgs)
         LoadIPodsAndLibrary()
     End Sub
 
-    Private Sub OnBrowseClick(ByVal e As Object, ByVal o As System.EventArgs)
+    Private Sub OnBrowseClick(ByVal sender As Object, ByVal e As System.EventArgs)
 
         Dim fDialog As New FolderBrowserDialog
 
@@ -63,19 +63,19 @@ Partial Public Class frmStart
 
     End Sub
 
-    Private Sub OnClearSearchClick(ByVal e As Object, ByVal o As System.EventArgs)
+    Private Sub OnClearSearchClick(ByVal sender As Object, ByVal e As System.EventArgs)
         Me.txtSearch.Text = ""
     End Sub
 
     Private Sub LogStartupMessage()
         HandlePodMessage(StringLookup.GetString(46772))
     End Sub
-    Private Sub OnPodChanged(ByVal e As PodLib.IPod)
+    Private Sub OnPodChanged(ByVal pod As PodLib.IPod)
 
         HandlePodMessage(StringLookup.GetString(4112))
     End Sub
 
-    Private Sub HandlePodMessage(ByVal e As String)
+    Private Sub HandlePodMessage(ByVal message As String)
 
         ' Once the stored last message equals this lookup string, every later message returns here
         ' without being counted.
@@ -85,7 +85,7 @@ Partial Public Class frmStart
 
         ' The count rises even while messages are suppressed.
         PodSyncHelper.MessageCount += 1
-        PodSyncHelper.LastMessage = e
+        PodSyncHelper.LastMessage = message
 
         If PodSyncHelper.SuppressMessages Then
             Exit Sub
@@ -134,34 +134,34 @@ Partial Public Class frmStart
 
     End Sub
 
-    Private Sub OnFormatChanged(ByVal e As Object, ByVal o As System.EventArgs)
+    Private Sub OnFormatChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         UpdateOutputPreview()
     End Sub
 
-    Private Sub OnPathChanged(ByVal e As Object, ByVal o As System.EventArgs)
+    Private Sub OnPathChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         UpdateOutputPreview()
 
     End Sub
 
-    Private Sub OnListChanged(ByVal e As Object, ByVal o As System.EventArgs)
+    Private Sub OnListChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         SetCustomOutputDir()
     End Sub
 
-    Private Sub OnOpenFirstLinkClick(ByVal e As Object, ByVal o As System.EventArgs)
+    Private Sub OnOpenFirstLinkClick(ByVal sender As Object, ByVal e As System.EventArgs)
 
         Process.Start(StringLookup.GetString(47076))
 
     End Sub
 
-    Private Sub OnOpenSecondLinkClick(ByVal e As Object, ByVal o As System.EventArgs)
+    Private Sub OnOpenSecondLinkClick(ByVal sender As Object, ByVal e As System.EventArgs)
         Process.Start(StringLookup.GetString(47162))
     End Sub
 
-    Private Sub OnOpenThirdLinkClick(ByVal e As Object, ByVal o As System.EventArgs)
+    Private Sub OnOpenThirdLinkClick(ByVal sender As Object, ByVal e As System.EventArgs)
         Process.Start(StringLookup.GetString(47248))
     End Sub
 
-    Private Sub OnDebugToggleClick(ByVal e As Object, ByVal o As System.EventArgs)
+    Private Sub OnDebugToggleClick(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim debugOn As Boolean = mnuDebugOn2.Checked
         If debugOn Then
             PodSyncHelper.DebugLogging = True
@@ -195,7 +195,7 @@ Partial Public Class frmStart
 
     End Sub
 
-    Private Sub OnAboutClick(ByVal e As Object, ByVal o As System.EventArgs)
+    Private Sub OnAboutClick(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim aboutForm As New frmAbout
 
         aboutForm.StartPosition = FormStartPosition.CenterParent
@@ -205,10 +205,10 @@ Partial Public Class frmStart
 
     End Sub
 
-    Private Sub OnNoOpClick(ByVal e As Object, ByVal o As System.EventArgs)
+    Private Sub OnNoOpClick(ByVal sender As Object, ByVal e As System.EventArgs)
     End Sub
 
-    Private Sub OnExitClick(ByVal e As Object, ByVal o As System.EventArgs)
+    Private Sub OnExitClick(ByVal sender As Object, ByVal e As System.EventArgs)
 
         ExitApplication()
 

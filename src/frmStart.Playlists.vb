@@ -52,7 +52,7 @@ Partial Public Class frmStart
 			Dim shouldWrite As Boolean
 
 			ReDim Bytes(CInt(br.BaseStream.Length - 1))
-			br.Read(Bytes, 0, CInt(bCount(br.BaseStream.Length)))
+			br.Read(Bytes, 0, ByteCount(br.BaseStream.Length))
 			br.Close()
 
 			' A file shorter than 32 bytes throws here. The exception is only printed, and nothing
@@ -164,12 +164,12 @@ Partial Public Class frmStart
 230:			Debug.WriteLine(Now.ToString())
 240:			If lstPlaylists.TrackCount > 1000 Then
 250:				SaveSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(4220), StringTable.StringLookup.GetString(4236), CStr(False))
-260:				Argghhh(50)
+260:				SetProgress(50)
 270:				Application.DoEvents()
 280:				SaveSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(4220), StringTable.StringLookup.GetString(4236), CStr(False))
-290:				Transcoding(GetPrimaryWorker())
+290:				StartWorker(GetBuildListWorker())
 300:				Application.DoEvents()
-310:				Argghhh(100)
+310:				SetProgress(100)
 320:				Application.DoEvents()
 330:				For i As Int64 = 1 To c
 					Application.DoEvents()
@@ -180,13 +180,13 @@ Partial Public Class frmStart
 350:			olvSongs.DataSource = lstPlaylists.BindingTrackList
 360:			olvSongs.SecondarySortColumn = TimeColumn()
 370:			olvSongs.Sort(TrackColumn())
-380:			FastFrenchFry(olvSongs)
+380:			RefreshSongList(olvSongs)
 390:			Debug.WriteLine(Now.ToString())
 
 400:			Try
 410:				Console.WriteLine(StringTable.StringLookup.GetString(46100))
 420:				SaveSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(4220), StringTable.StringLookup.GetString(4236), CStr(True))
-430:				StopTranscoding(GetPrimaryWorker())
+430:				StopWorker(GetBuildListWorker())
 440:			Catch ex As Exception
 450:			End Try
 

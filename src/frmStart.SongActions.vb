@@ -163,14 +163,14 @@ Partial Public Class frmStart
 
 #End Region
 
-#Region "Create Play List"
-    Private Sub createPlayListToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+#Region "Wait windows"
+    Private Sub ShowBuildListWindow(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
         Dim frm As New frmBuildList
         frm.StartPosition = FormStartPosition.CenterParent
         frm.ShowDialog()
     End Sub
 
-    Private Sub EditPlayLists(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub ShowSearchDevicesWindow(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
 
         SaveSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(4220), StringTable.StringLookup.GetString(27560), "")
 
@@ -186,9 +186,9 @@ Partial Public Class frmStart
 
 #End Region
 
-#Region "Shufle songs"
+#Region "Check selected songs"
 
-    Private Sub ShufleSongs(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CheckSelectedSongs(ByVal sender As Object, ByVal e As System.EventArgs)
 
         Dim element As Track
 
@@ -209,9 +209,9 @@ Partial Public Class frmStart
 
 #End Region
 
-#Region "Remove Song From Shufle Song"
+#Region "Uncheck selected songs"
 
-    Private Sub RemoveSongFromShufleSong(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub UncheckSelectedSongs(ByVal sender As Object, ByVal e As System.EventArgs)
 
         Dim element As Track
 
@@ -235,13 +235,13 @@ Partial Public Class frmStart
 
 #End Region
 
-#Region "Select All"
+#Region "Check all songs"
 
     ''' <summary>
     ''' Objects is the full model list, so rows hidden by the text filter are checked too. A
     ''' selection is still required first.
     ''' </summary>
-    Private Sub SelectAll(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CheckAllSongs(ByVal sender As Object, ByVal e As System.EventArgs)
 
         If GetSelectedCount(GetSelectedIndices(olvSongs)) <= 0 Then
             MsgBox(StringTable.StringLookup.GetString(46634), MsgBoxStyle.OkOnly)

@@ -18,7 +18,7 @@ Partial Public Class frmStart
     ''' language is applied before any localized message box is shown, and the update timer is
     ''' started only once everything else is set up.
     ''' </summary>
-    Private Sub RunStartupSequence2(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RunStartupSequence(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim result As MsgBoxResult
         Dim fontName As String
         Dim fontSize As Integer

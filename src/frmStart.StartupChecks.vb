@@ -152,20 +152,20 @@ Partial Public Class frmStart
     End Sub
 
     Private Sub OnClearSearchMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
-        ButClearSearch.Image = GetHostInfoPrimary()
+        ButClearSearch.Image = GetClearSearchPressedImage()
     End Sub
 
-    Private Sub OnClearSearchClick2(ByVal sender As Object, ByVal e As System.EventArgs)
-        ButClearSearch.Image = GetHostInfoSecondary()
+    Private Sub OnClearSearchLeave(ByVal sender As Object, ByVal e As System.EventArgs)
+        ButClearSearch.Image = GetClearSearchImage()
     End Sub
 
     Private Sub OnClearSearchHover(ByVal sender As Object, ByVal e As System.EventArgs)
         ButClearSearch.Image = GetClearSearchHoverImage()
     End Sub
 
-    Private Sub OnSearchClearMouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub OnClearSearchMouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         txtSearch.Text = ""
-        ButClearSearch.Image = GetHostInfoSecondary()
+        ButClearSearch.Image = GetClearSearchImage()
     End Sub
 
     Private Sub OnStatusRefresh(ByVal sender As Object, ByVal e As System.EventArgs)

@@ -32,7 +32,7 @@ Partial Class frmStart
     Friend WithEvents sBarSelected As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents sBarProgress As System.Windows.Forms.ToolStripProgressBar
     Friend WithEvents _ratingRenderer As BrightIdeasSoftware.MultiImageRenderer
-    Friend WithEvents _convertWorker As System.ComponentModel.BackgroundWorker
+    Friend WithEvents _buildListWorker As System.ComponentModel.BackgroundWorker
     Friend WithEvents _iconImageList As System.Windows.Forms.ImageList
     Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents mnuDebugOn As System.Windows.Forms.ToolStripMenuItem
@@ -132,7 +132,7 @@ Partial Class frmStart
     Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents chkCreateXML As System.Windows.Forms.CheckBox
     Friend WithEvents ToolStripMenuItem10 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents mnuRissian As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRussian As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuChinese As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuJapanese As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents groupFolders As System.Windows.Forms.GroupBox
@@ -166,7 +166,7 @@ Partial Class frmStart
         Me.mnuSpanish2 = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuFrench2 = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripMenuItem10 = New System.Windows.Forms.ToolStripSeparator()
-        Me.mnuRissian = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuRussian = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuChinese = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuJapanese = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuHelpMenu = New System.Windows.Forms.ToolStripMenuItem()
@@ -182,11 +182,11 @@ Partial Class frmStart
         Me.mnuAbout2 = New System.Windows.Forms.ToolStripMenuItem()
         Me.GoClassicProToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.SongsContextMenu = New System.Windows.Forms.ContextMenuStrip(Me._components)
-        Me.ToolStripMenuItem30 = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripMenuItem31 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuCheckSelected = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuUncheckSelected = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator5 = New System.Windows.Forms.ToolStripSeparator()
-        Me.ToolStripMenuItem32 = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripMenuItem33 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuCheckAll = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuUncheckAll = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator6 = New System.Windows.Forms.ToolStripSeparator()
         Me.ToolStripMenuItem34 = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator7 = New System.Windows.Forms.ToolStripSeparator()
@@ -285,7 +285,7 @@ Partial Class frmStart
         Me.updateSelectedTimer = New System.Windows.Forms.Timer(Me._components)
         Me.RefreshTimer = New System.Windows.Forms.Timer(Me._components)
         Me.tmrWeb = New System.Windows.Forms.Timer(Me._components)
-        Me._convertWorker = New System.ComponentModel.BackgroundWorker()
+        Me._buildListWorker = New System.ComponentModel.BackgroundWorker()
         Me._scanWorker = New System.ComponentModel.BackgroundWorker()
         Me.BackgroundLoader = New System.ComponentModel.BackgroundWorker()
         Me.LoadWorker = New System.ComponentModel.BackgroundWorker()
@@ -330,7 +330,7 @@ Partial Class frmStart
         Me.mnuPopupSelect.Visible = False
         Me.mnuDebugOn.Visible = False
         Me.ToolStripMenuItem19.Visible = False
-        Me.mnuLanguageMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuEnglish2, Me.mnuGerman2, Me.mnuSpanish2, Me.mnuFrench2, Me.ToolStripMenuItem10, Me.mnuRissian, Me.mnuChinese, Me.mnuJapanese})
+        Me.mnuLanguageMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuEnglish2, Me.mnuGerman2, Me.mnuSpanish2, Me.mnuFrench2, Me.ToolStripMenuItem10, Me.mnuRussian, Me.mnuChinese, Me.mnuJapanese})
         Me.mnuLanguageMenu.Text = "&Language"
         Me.mnuEnglish2.Tag = StringTable.StringLookup.GetString(2980)
         Me.mnuEnglish2.Text = "English"
@@ -340,8 +340,8 @@ Partial Class frmStart
         Me.mnuSpanish2.Text = "Spanish"
         Me.mnuFrench2.Tag = StringTable.StringLookup.GetString(1138)
         Me.mnuFrench2.Text = "French"
-        Me.mnuRissian.Tag = StringTable.StringLookup.GetString(1042)
-        Me.mnuRissian.Text = "Russian"
+        Me.mnuRussian.Tag = StringTable.StringLookup.GetString(1042)
+        Me.mnuRussian.Text = "Russian"
         Me.mnuChinese.Tag = StringTable.StringLookup.GetString(1194)
         Me.mnuChinese.Text = "Chinese"
         Me.mnuJapanese.Tag = StringTable.StringLookup.GetString(1060)
@@ -359,12 +359,12 @@ Partial Class frmStart
         '
         'SongsContextMenu
         '
-        Me.SongsContextMenu.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuItem30, Me.ToolStripMenuItem31, Me.ToolStripSeparator5, Me.ToolStripMenuItem32, Me.ToolStripMenuItem33, Me.ToolStripSeparator6, Me.ToolStripMenuItem34, Me.ToolStripSeparator7})
+        Me.SongsContextMenu.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuCheckSelected, Me.mnuUncheckSelected, Me.ToolStripSeparator5, Me.mnuCheckAll, Me.mnuUncheckAll, Me.ToolStripSeparator6, Me.ToolStripMenuItem34, Me.ToolStripSeparator7})
         Me.SongsContextMenu.Size = New System.Drawing.Size(180, 120)
-        Me.ToolStripMenuItem30.Text = "Check selected"
-        Me.ToolStripMenuItem31.Text = "Uncheck selected"
-        Me.ToolStripMenuItem32.Text = "Check all"
-        Me.ToolStripMenuItem33.Text = "Uncheck all"
+        Me.mnuCheckSelected.Text = "Check selected"
+        Me.mnuUncheckSelected.Text = "Uncheck selected"
+        Me.mnuCheckAll.Text = "Check all"
+        Me.mnuUncheckAll.Text = "Uncheck all"
         Me.ToolStripSeparator6.Visible = False
         Me.ToolStripMenuItem34.Visible = False
         Me.ToolStripSeparator7.Visible = False
@@ -667,7 +667,7 @@ Partial Class frmStart
         '
         Me.updateSelectedTimer.Interval = 200
         Me.tmrWeb.Interval = 60000
-        Me._convertWorker.WorkerSupportsCancellation = True
+        Me._buildListWorker.WorkerSupportsCancellation = True
         Me._scanWorker.WorkerSupportsCancellation = True
         Me.BackgroundLoader.WorkerSupportsCancellation = True
         Me.LoadWorker.WorkerSupportsCancellation = True
@@ -715,7 +715,7 @@ Partial Class frmStart
         '
         'wiring
         '
-        AddHandler Me.Load, AddressOf RunStartupSequence2
+        AddHandler Me.Load, AddressOf RunStartupSequence
         AddHandler Me.FormClosing, AddressOf HandleFormClosing
         AddHandler Me.UpdateTimer.Tick, AddressOf HandleStartup
         AddHandler Me.updateSelectedTimer.Tick, AddressOf DisableAndRefreshSongs
@@ -726,16 +726,16 @@ Partial Class frmStart
         AddHandler Me.cboPlaylists.SelectedIndexChanged, AddressOf OnPlaylistSelected
         AddHandler Me.txtSearch.TextChanged, AddressOf txtSearch_TextChanged
         AddHandler Me.ButClearSearch.MouseDown, AddressOf OnClearSearchMouseDown
-        AddHandler Me.ButClearSearch.MouseUp, AddressOf OnSearchClearMouseUp
+        AddHandler Me.ButClearSearch.MouseUp, AddressOf OnClearSearchMouseUp
         AddHandler Me.ButClearSearch.MouseEnter, AddressOf OnClearSearchHover
-        AddHandler Me.ButClearSearch.MouseLeave, AddressOf OnClearSearchClick2
+        AddHandler Me.ButClearSearch.MouseLeave, AddressOf OnClearSearchLeave
         AddHandler Me.olvSongs.ItemChecked, AddressOf OnSongItemChecked
         AddHandler Me.olvSongs.DoubleClick, AddressOf ApplySongCheckState
         AddHandler Me.olvSongs.BeforeSorting, AddressOf HandleBeforeSortingNoOp
-        AddHandler Me.ToolStripMenuItem30.Click, AddressOf ShufleSongs
-        AddHandler Me.ToolStripMenuItem31.Click, AddressOf RemoveSongFromShufleSong
-        AddHandler Me.ToolStripMenuItem32.Click, AddressOf SelectAll
-        AddHandler Me.ToolStripMenuItem33.Click, AddressOf OnCopyClick
+        AddHandler Me.mnuCheckSelected.Click, AddressOf CheckSelectedSongs
+        AddHandler Me.mnuUncheckSelected.Click, AddressOf UncheckSelectedSongs
+        AddHandler Me.mnuCheckAll.Click, AddressOf CheckAllSongs
+        AddHandler Me.mnuUncheckAll.Click, AddressOf UncheckAllSongs
         AddHandler Me.cmdCopy.Click, AddressOf CopyFiles
         AddHandler Me.mnuCopy2.Click, AddressOf CopyFiles
         AddHandler Me.cmdBrowse.Click, AddressOf OnBrowseClick
@@ -757,15 +757,15 @@ Partial Class frmStart
         AddHandler Me.mnuSupport2.Click, AddressOf OnOpenSecondLinkClick
         AddHandler Me.mnuGoClassicPro.Click, AddressOf OnOpenThirdLinkClick
         AddHandler Me.GoClassicProToolStripMenuItem.Click, AddressOf OnOpenThirdLinkClick
-        AddHandler Me.mnuEnglish2.Click, AddressOf RunStartupSequence
-        AddHandler Me.mnuGerman2.Click, AddressOf RunAlternateStartupSequence
-        AddHandler Me.mnuSpanish2.Click, AddressOf RunSecondaryStartupSequence
-        AddHandler Me.mnuFrench2.Click, AddressOf RunSchemeWorkflow
-        AddHandler Me.mnuRissian.Click, AddressOf RunSongToggleWorkflow
-        AddHandler Me.mnuChinese.Click, AddressOf RunFinalizeWorkflow
-        AddHandler Me.mnuJapanese.Click, AddressOf RunCleanupWorkflow
-        AddHandler Me._convertWorker.DoWork, AddressOf createPlayListToolStripMenuItem_Click
-        AddHandler Me._scanWorker.DoWork, AddressOf EditPlayLists
+        AddHandler Me.mnuEnglish2.Click, AddressOf OnEnglishClick
+        AddHandler Me.mnuGerman2.Click, AddressOf OnGermanClick
+        AddHandler Me.mnuSpanish2.Click, AddressOf OnSpanishClick
+        AddHandler Me.mnuFrench2.Click, AddressOf OnFrenchClick
+        AddHandler Me.mnuRussian.Click, AddressOf OnRussianClick
+        AddHandler Me.mnuChinese.Click, AddressOf OnChineseClick
+        AddHandler Me.mnuJapanese.Click, AddressOf OnJapaneseClick
+        AddHandler Me._buildListWorker.DoWork, AddressOf ShowBuildListWindow
+        AddHandler Me._scanWorker.DoWork, AddressOf ShowSearchDevicesWindow
         AddHandler Me.BackgroundLoader.DoWork, AddressOf OpenMultiSelectDialog
     End Sub
 End Class

@@ -136,7 +136,7 @@ Public Module Harness
         For Each r In rows
             frm.olvSongs.SelectedIndices.Add(r)
         Next
-        frm.ToolStripMenuItem30.PerformClick()
+        frm.mnuCheckSelected.PerformClick()
         Tick(frm)
     End Sub
 

@@ -77,7 +77,7 @@ Public Class RuleTests
             frm.txtBrowsePath.Text = NewTemp()
             For Each expected In {"MessageBoxForm", "FrmCopy"}
                 frm.olvSongs.SelectedIndex = 0
-                frm.ToolStripMenuItem32.PerformClick()
+                frm.mnuCheckAll.PerformClick()
                 Tick(frm)
                 Dim shown = Dialogs(Sub() frm.cmdCopy.PerformClick(), AddressOf CopyDone).Single()
                 Assert.StartsWith(expected & "|", shown)

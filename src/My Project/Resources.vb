@@ -6,18 +6,18 @@ Namespace Global
         End Function
 
         ' The clear-search button's pictures: pressed, normal, hovered.
-        Public Function GetHostInfoPrimary() As Image
+        Public Function GetClearSearchPressedImage() As Image
             Return Blank(16, 16)
         End Function
-        Public Function GetHostInfoSecondary() As Image
+        Public Function GetClearSearchImage() As Image
             Return Blank(16, 16)
         End Function
         Public Function GetClearSearchHoverImage() As Image
             Return Blank(16, 16)
         End Function
 
-        Public Class HostInfo
-            Public Shared Function GetImage() As Image
+        Public Class FormPictures
+            Public Shared Function GetCopyErrorImage() As Image
                 Return Blank(32, 32)
             End Function
             Public Shared Function GetEnglishImage() As Image
