@@ -31,8 +31,8 @@ Partial Public Class FrmCopy
 160:        Dim destPath As String = ""
 170:        TmrTimer1.Enabled = True
 180:        _copyStarted = True
-190:        _previousPercent = 0
-200:        _bytesCopied = 0
+190:        _existingFileAnswer = 0
+200:        _skippedFiles = 0
 210:        If Trim(frmStart.txtBrowsePath.Text) = "" Then
 220:            MsgBox(PodSyncHelper.LangStrings(63), MsgBoxStyle.OkOnly)
 230:            Exit Sub
@@ -260,8 +260,8 @@ Partial Public Class FrmCopy
 2470:           PodSyncHelper.FiFilter(outputFolder, True)
 2480:           If PodSyncHelper.DebugMode Then DebugLogger.LogUnhandledException(StringLookup.GetString(21150))
 2490:           Dim startTime As Object = PodSyncHelper.GetTimeString()
-2500:           ProcessHostItem(StringLookup.GetString(21176))
-2510:           ProcessHostItem(StringLookup.GetString(21238))
+2500:           WriteToConsole(StringLookup.GetString(21176))
+2510:           WriteToConsole(StringLookup.GetString(21238))
 2520:           If PodSyncHelper.DebugMode Then DebugLogger.LogUnhandledException(StringLookup.GetString(21300))
 2540:           Dim createXml As Boolean = frmStart.chkCreateXML.Checked
 2550:           Dim PlList As PlayCountLogger = Nothing
@@ -319,7 +319,7 @@ Partial Public Class FrmCopy
 3020:                       If _cancelRequested Then
 3030:                           cmdCancel.Enabled = False
 3040:                           lstErrors.Items.Add(PodSyncHelper.GetTimeString() & PodSyncHelper.LangStrings(241))
-3050:                           ProcessHostItem(StringLookup.GetString(21756))
+3050:                           WriteToConsole(StringLookup.GetString(21756))
 3060:                           GoTo 7810
                         End If
 3080:                       Try
@@ -424,12 +424,12 @@ Partial Public Class FrmCopy
 4040:                           If Not rememberChoice Then
 4050:                               If File.Exists(destPath) Then
 4060:                                   If frmStart.optUnattended.Checked Then
-4070:                                       If frmStart.unOpt1.Checked Then _previousPercent = 1
-4080:                                       If frmStart.unOpt2.Checked Then _previousPercent = 2
+4070:                                       If frmStart.unOpt1.Checked Then _existingFileAnswer = 1
+4080:                                       If frmStart.unOpt2.Checked Then _existingFileAnswer = 2
 4090:                                   End If
-4100:                                   Select Case _previousPercent
-                                        ' _previousPercent is reused here as the stored answer
-                                        ' for existing files: 0 means ask, 1 overwrite, 2
+4100:                                   Select Case _existingFileAnswer
+                                        ' _existingFileAnswer is the stored answer for
+                                        ' existing files: 0 means ask, 1 overwrite, 2
                                         ' skip. It is reset to 0 at the start of every run, so
                                         ' a stored answer lasts for one run only. Case 0 opens
                                         ' FrmCopyError as a modal dialog with the file name
@@ -450,16 +450,15 @@ Partial Public Class FrmCopy
                                             ' branch at 4530. rememberChoice is local and starts
                                             ' False on every run.
                                             rememberChoice = True
-4200:                                           _previousPercent = 1
+4200:                                           _existingFileAnswer = 1
 4210:                                       Case 2
                                             ' Skipping an existing file adds one to
-                                            ' _bytesCopied. This counter counts skipped files,
-                                            ' not bytes, and is reset to 0 at the start of the
-                                            ' run.
+                                            ' _skippedFiles, which is reset to 0 at the start of
+                                            ' the run.
                                             rememberChoice = True
-4220:                                           _bytesCopied = _bytesCopied + 1
+4220:                                           _skippedFiles = _skippedFiles + 1
 4230:                                           deleteExisting = False
-4240:                                           _previousPercent = 2
+4240:                                           _existingFileAnswer = 2
 4250:                                           doCopy = False
 4260:                                   End Select
 4270:                               Else
@@ -473,11 +472,11 @@ Partial Public Class FrmCopy
                                     ' ExistingFileAction overrides what was just decided for
                                     ' this track. The first value overwrites this file only.
                                     ' The second overwrites and also sets rememberChoice and
-                                    ' _previousPercent = 1, so later tracks are not asked. The
+                                    ' _existingFileAnswer = 1, so later tracks are not asked. The
                                     ' third skips this file. The fourth skips and sets
-                                    ' _previousPercent = 2, so the next existing file is
+                                    ' _existingFileAnswer = 2, so the next existing file is
                                     ' skipped by Case 2 above, which then remembers it. Each
-                                    ' skip adds one to _bytesCopied. A value matching none of
+                                    ' skip adds one to _skippedFiles. A value matching none of
                                     ' the four leaves deleteExisting and doCopy as the prompt
                                     ' Select set them.
                                     Case StringLookup.GetString(22124)
@@ -487,21 +486,21 @@ Partial Public Class FrmCopy
 4360:                                   Case StringLookup.GetString(22190)
 4370:                                       If PodSyncHelper.DebugMode Then DebugLogger.LogUnhandledException(StringLookup.GetString(22206))
                                         ' Overwrite-all: rememberChoice together with
-                                        ' _previousPercent = 1 keeps every later track from
+                                        ' _existingFileAnswer = 1 keeps every later track from
                                         ' being asked.
                                         rememberChoice = True
-4380:                                       _previousPercent = 1
+4380:                                       _existingFileAnswer = 1
 4390:                                       deleteExisting = True
 4400:                                       doCopy = True
 4410:                                   Case StringLookup.GetString(22270)
 4420:                                       If PodSyncHelper.DebugMode Then DebugLogger.LogUnhandledException(StringLookup.GetString(22278))
-4430:                                       _bytesCopied = _bytesCopied + 1
+4430:                                       _skippedFiles = _skippedFiles + 1
 4440:                                       deleteExisting = False
 4450:                                       doCopy = False
 4460:                                   Case StringLookup.GetString(22332)
 4470:                                       If PodSyncHelper.DebugMode Then DebugLogger.LogUnhandledException(StringLookup.GetString(22346))
-4480:                                       _bytesCopied = _bytesCopied + 1
-4490:                                       _previousPercent = 2
+4480:                                       _skippedFiles = _skippedFiles + 1
+4490:                                       _existingFileAnswer = 2
 4500:                                       deleteExisting = False
 4510:                                       doCopy = False
 4520:                               End Select
@@ -524,18 +523,18 @@ Partial Public Class FrmCopy
                                         ' rememberChoice is already True here, so setting it
                                         ' again changes nothing.
                                         rememberChoice = True
-4600:                                       _previousPercent = 1
+4600:                                       _existingFileAnswer = 1
 4610:                                       deleteExisting = True
 4620:                                       doCopy = True
 4630:                                   Case StringLookup.GetString(22270)
 4640:                                       If PodSyncHelper.DebugMode Then DebugLogger.LogUnhandledException(StringLookup.GetString(22278))
-4650:                                       _bytesCopied = _bytesCopied + 1
+4650:                                       _skippedFiles = _skippedFiles + 1
 4660:                                       deleteExisting = False
 4670:                                       doCopy = False
 4680:                                   Case StringLookup.GetString(22332)
 4690:                                       If PodSyncHelper.DebugMode Then DebugLogger.LogUnhandledException(StringLookup.GetString(22346))
-4700:                                       _bytesCopied = _bytesCopied + 1
-4710:                                       _previousPercent = 2
+4700:                                       _skippedFiles = _skippedFiles + 1
+4710:                                       _existingFileAnswer = 2
 4720:                                       deleteExisting = False
 4730:                                       doCopy = False
 4740:                               End Select
@@ -918,8 +917,8 @@ Partial Public Class FrmCopy
 7880:           frmStart.Refresh()
 7890:           lblCopying.Text = CStr(PodSyncHelper.LangStrings(53))
 7900:           cmdCancel.Text = CStr(PodSyncHelper.LangStrings(15))
-7910:           ProcessHostItem(StringLookup.GetString(24808))
-7920:           ProcessHostItem(StringLookup.GetString(24860))
+7910:           WriteToConsole(StringLookup.GetString(24808))
+7920:           WriteToConsole(StringLookup.GetString(24860))
 7930:           cmdCancel.Enabled = True
 7940:           PodSyncHelper.IsCopying = False
 7950:           TmrTimer1.Enabled = False

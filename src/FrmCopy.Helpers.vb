@@ -19,7 +19,7 @@ Partial Public Class FrmCopy
         If PodSyncHelper.IsCopying Then _cancelRequested = True Else Close()
     End Sub
 
-    Private Sub ProcessHostItem(ByVal text As String)
+    Private Sub WriteToConsole(ByVal text As String)
         Console.WriteLine(text)
     End Sub
 

@@ -23,9 +23,9 @@ Partial Public Class FrmCopy
 #Region "Update ProgressBar"
 
     Private Sub ReportByteProgress(ByVal nTotalBytes As Long, ByVal nBytesDone As Long)
-        ' Dividing as Double avoids integer division, so 512 of 2048 bytes gives 25. A zero total
-        ' gives NaN or infinity, which CInt rejects with an OverflowException.
-        XPBar0.Value = CInt((CType(nBytesDone, Double) / CType(nTotalBytes, Double)) * 100)
+        ' The / operator divides as Double, so 512 of 2048 bytes gives 25. A zero total gives NaN
+        ' or infinity, which CInt rejects with an OverflowException.
+        XPBar0.Value = CInt(nBytesDone / nTotalBytes * 100)
         ' Lets the bar repaint while the caller keeps the UI thread busy.
         Application.DoEvents()
     End Sub
@@ -36,15 +36,14 @@ Partial Public Class FrmCopy
     Private Sub OnCoverPictureAvailable(ByVal sender As System.Object, ByVal e As AudioSoundRecorder.CdCoverPictureFileAvailableExEventArgs)
 100:
         ' Only medium and large covers are used; smaller sizes are ignored.
-        Dim bBigBigMedium As Boolean = e.nSize = AudioSoundRecorder.enumCdCoverSizes.CD_COVER_SIZE_MEDIUM Or e.nSize = AudioSoundRecorder.enumCdCoverSizes.CD_COVER_SIZE_LARGE
+        Dim bMediumOrLarge As Boolean = e.nSize = AudioSoundRecorder.enumCdCoverSizes.CD_COVER_SIZE_MEDIUM Or e.nSize = AudioSoundRecorder.enumCdCoverSizes.CD_COVER_SIZE_LARGE
 
-        If Not bBigBigMedium Then
+        If Not bMediumOrLarge Then
             Return
         End If
 
         ' Only the first qualifying cover is loaded; later events return here.
-        Dim bChecking As Boolean = _coverFetched
-        If bChecking Then
+        If _coverFetched Then
             Return
         End If
 

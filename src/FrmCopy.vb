@@ -8,15 +8,15 @@ Partial Public Class FrmCopy
 
     Private _copyStarted As Boolean
     Private _cancelRequested As Boolean
-    Private _bytesCopied As Long
-    Private _previousPercent As Integer
+    Private _skippedFiles As Long
+    Private _existingFileAnswer As Integer
     Private _errorMessages As New List(Of String)
     Private _coverPicturePath As String
     Private _destinationPath As String
     ''' <summary>
     ''' VB array bounds are inclusive, so this holds 201 slots, indexed 0 through 200.
     ''' </summary>
-    Private _fileItems(200) As Object
+    Private _errorList(200) As Object
     Private _coverFetched As Boolean
     Private _cddbLookupFailed As Boolean
     Private _isRunning As Boolean

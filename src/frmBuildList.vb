@@ -18,7 +18,7 @@ Public Class frmBuildList
 
     Private Sub frmBuildList_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        Me.Text = CStr(CType(PodTools.PodSyncHelper.LangStrings, Object())(160))
+        Me.Text = CStr(PodTools.PodSyncHelper.LangStrings(160))
         tmrMonitor.Enabled = True
         For lngCount As Long = 1 To 1000
             Application.DoEvents()

@@ -7,7 +7,7 @@ Public Class frmSplash
 
 #Region "Instance"
     Private LoadTime As DateTime
-    Private mDummy As Long = 0
+    Private mBarPosition As Long = 0
     Public _DoClose As Boolean = False
 
 #End Region
@@ -63,12 +63,10 @@ Public Class frmSplash
             Threading.Thread.Sleep(20)
             ' Value is set before the increment and the counter wraps to 0 after 100, so it always
             ' stays within the bar's 0 to 100 range.
-            Me.ProgressBar1.Value = CInt(Me.mDummy)
-            mDummy += 1
-            Dim bComplete As Boolean = (Me.mDummy > 100)
-
-            If bComplete Then
-                Me.mDummy = 0
+            Me.ProgressBar1.Value = CInt(Me.mBarPosition)
+            mBarPosition += 1
+            If Me.mBarPosition > 100 Then
+                Me.mBarPosition = 0
 
             End If
             ' The DoEvents calls let Timer1 ticks and repaints run while the loop blocks.
@@ -82,7 +80,7 @@ Public Class frmSplash
     End Sub
 
     Public Function CanClose() As Boolean
-        Dim result As Boolean = 0
+        Dim result As Boolean = False
         ' If Load has not run, LoadTime is DateTime.MinValue, so only the flag decides.
         Const WAIT_SECONDS As Integer = 30
         Dim shutDown As Boolean = (GetSetting("iDump", "Preferences", "ShutDownChecked", "") = "Yes")
@@ -152,10 +150,10 @@ Public Class frmSplash
             Exit Sub
         End If
 
-        Me.ProgressBar1.Value = CInt(Me.mDummy)
-        mDummy += 1
-        If Me.mDummy > 100 Then
-            Me.mDummy = 0
+        Me.ProgressBar1.Value = CInt(Me.mBarPosition)
+        mBarPosition += 1
+        If Me.mBarPosition > 100 Then
+            Me.mBarPosition = 0
         End If
         ' Refreshed each second from saved settings, with the designer text as the fallback.
         lblStatus.Text = GetSetting(StringTable.StringLookup.GetString(1812), StringTable.StringLookup.GetString(27746), StringTable.StringLookup.GetString(27764), StringTable.StringLookup.GetString(27674))

@@ -44,7 +44,7 @@ Partial Public Class frmStart
                 Try
                     bResult = olvSongs.Items.Count > 0
                     If bResult = True Then
-                        sBarSongs2.Text = CStr(CType(PodTools.PodSyncHelper.LangStrings, Object())(42) & StringTable.StringLookup.GetString(24794) & CType(PodTools.PodSyncHelper.CurrentDevice, PodLib.IPod).Playlists(0).TrackCount)
+                        sBarSongs2.Text = CStr(PodTools.PodSyncHelper.LangStrings(42) & StringTable.StringLookup.GetString(24794) & CType(PodTools.PodSyncHelper.CurrentDevice, PodLib.IPod).Playlists(0).TrackCount)
                         olvSongs.SelectedIndex = 0
                     End If
                 Catch ex As Exception
@@ -63,7 +63,7 @@ Partial Public Class frmStart
                         If bResult = True Then
                             Dim msgInfo As New MyMsgBox
                             msgInfo.StartPosition = FormStartPosition.CenterParent
-                            msgInfo.lblInfo.Text = CStr(CType(PodTools.PodSyncHelper.LangStrings, Object())(253))
+                            msgInfo.lblInfo.Text = CStr(PodTools.PodSyncHelper.LangStrings(253))
                             ' Reset before the dialog opens. Only the dialog setting it back to
                             ' True makes the notice below show again.
                             PodTools.PodSyncHelper.DoNotShowAgain = False
@@ -82,7 +82,7 @@ Partial Public Class frmStart
                             If bResult = True Then
                                 Dim msgDevice As New MyMsgBox
                                 msgDevice.StartPosition = FormStartPosition.CenterParent
-                                msgDevice.lblInfo.Text = CStr(CType(PodTools.PodSyncHelper.LangStrings, Object())(254))
+                                msgDevice.lblInfo.Text = CStr(PodTools.PodSyncHelper.LangStrings(254))
                                 PodTools.PodSyncHelper.DoNotShowAgain = False
                                 msgDevice.ShowDialog()
                                 bResult = PodTools.PodSyncHelper.DoNotShowAgain
