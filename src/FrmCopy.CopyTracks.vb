@@ -257,7 +257,7 @@ Partial Public Class FrmCopy
 2440:           outputFolder = Trim(frmStart.txtBrowsePath.Text)
 2450:           If Strings.Right(outputFolder, 1) <> StringLookup.GetString(462) Then outputFolder = outputFolder & StringLookup.GetString(462)
 2460:           If Strings.Right(PodSyncHelper.DefaultOutputPath, 1) = StringLookup.GetString(462) Then PodSyncHelper.DefaultOutputPath = Strings.Left(PodSyncHelper.DefaultOutputPath, Len(PodSyncHelper.DefaultOutputPath) - 1)
-2470:           PodSyncHelper.FiFilter(outputFolder, True)
+2470:           PodSyncHelper.FilterFileName(outputFolder, True)
 2480:           If PodSyncHelper.DebugMode Then DebugLogger.LogUnhandledException(StringLookup.GetString(21150))
 2490:           Dim startTime As Object = PodSyncHelper.GetTimeString()
 2500:           WriteToConsole(StringLookup.GetString(21176))
@@ -324,21 +324,21 @@ Partial Public Class FrmCopy
                         End If
 3080:                       Try
 3090:                           If song.Artist = "" And song.Album = "" Then
-3100:                               destPath = PodSyncHelper.LangStrings(66) & StringLookup.GetString(462) & PodSyncHelper.ShortenedString(song.Title, False, True)
+3100:                               destPath = PodSyncHelper.LangStrings(66) & StringLookup.GetString(462) & PodSyncHelper.CleanFileName(song.Title, False, True)
 3110:                           Else
 3130:                               If InStr(frmStart.txtOutPutFormat.Text, StringLookup.GetString(21826), CompareMethod.Text) = 0 Then
 3140:                                   frmStart.txtOutPutFormat.Text = Trim(frmStart.txtOutPutFormat.Text) & StringLookup.GetString(21834)
 3150:                               End If
 3160:                               If PodSyncHelper.DebugMode Then DebugLogger.LogUnhandledException(StringLookup.GetString(21844))
 3170:                               Dim titleText As String = song.Title
-3180:                               PodSyncHelper.FiFilter(titleText, False)
+3180:                               PodSyncHelper.FilterFileName(titleText, False)
 3190:                               Try
-3200:                                   artistName = PodSyncHelper.ShortenedString(Trim(song.Artist), False, True)
-3210:                                   albumName = PodSyncHelper.ShortenedString(Trim(song.Album), False, True)
-3220:                                   titleName = PodSyncHelper.ShortenedString(Trim(song.Title), False, True)
-3230:                                   genreName = PodSyncHelper.ShortenedString(Trim(song.Genre), False, True)
-3240:                                   trackName = PodSyncHelper.ShortenedString(Trim(CStr(song.TrackNumber)), False, True)
-3250:                                   yearName = PodSyncHelper.ShortenedString(Trim(CStr(song.Year)), False, True)
+3200:                                   artistName = PodSyncHelper.CleanFileName(Trim(song.Artist), False, True)
+3210:                                   albumName = PodSyncHelper.CleanFileName(Trim(song.Album), False, True)
+3220:                                   titleName = PodSyncHelper.CleanFileName(Trim(song.Title), False, True)
+3230:                                   genreName = PodSyncHelper.CleanFileName(Trim(song.Genre), False, True)
+3240:                                   trackName = PodSyncHelper.CleanFileName(Trim(CStr(song.TrackNumber)), False, True)
+3250:                                   yearName = PodSyncHelper.CleanFileName(Trim(CStr(song.Year)), False, True)
 3260:                               Catch ex As Exception
 3270:                               End Try
 3280:                               Try
@@ -348,20 +348,20 @@ Partial Public Class FrmCopy
 3320:                                   destPath = Replace(destPath, StringLookup.GetString(21914), genreName)
 3330:                                   destPath = Replace(destPath, StringLookup.GetString(21922), trackName)
 3340:                                   destPath = Replace(destPath, StringLookup.GetString(21930), yearName)
-3350:                                   destPath = PodSyncHelper.ShortenedString(destPath, False, False)
+3350:                                   destPath = PodSyncHelper.CleanFileName(destPath, False, False)
 3360:                               Catch ex As Exception
 3370:                               End Try
                         End If
 3470:                           Try
 3490:                               destPath = outputFolder & destPath
 3500:                               destPath = destPath & devicePathTail
-3510:                               destPath = PodSyncHelper.ShortenedString(destPath, True, False)
+3510:                               destPath = PodSyncHelper.CleanFileName(destPath, True, False)
 3520:                           Catch ex As Exception
 3530:                           End Try
 3540:                           Try
-3550:                               artistName = PodSyncHelper.ShortenedString(Trim(song.Artist), False, True)
-3560:                               albumName = PodSyncHelper.ShortenedString(Trim(song.Album), False, True)
-3570:                               titleName = PodSyncHelper.ShortenedString(Trim(song.Title), False, True)
+3550:                               artistName = PodSyncHelper.CleanFileName(Trim(song.Artist), False, True)
+3560:                               albumName = PodSyncHelper.CleanFileName(Trim(song.Album), False, True)
+3570:                               titleName = PodSyncHelper.CleanFileName(Trim(song.Title), False, True)
 3580:                           Catch ex As Exception
 3590:                               If artistName Is Nothing Then artistName = CStr(PodSyncHelper.LangStrings(66))
 3600:                               If albumName Is Nothing Then albumName = CStr(PodSyncHelper.LangStrings(66))

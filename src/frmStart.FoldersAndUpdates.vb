@@ -72,10 +72,9 @@ Partial Public Class frmStart
     ''' </summary>
     Private Sub OnItemAddedFilterFiles(ByVal sender As Object, ByVal e As Jam.Shell.AddItemEventArgs)
 
-        Dim bPrevention As Boolean = Not e.Item.IsFolder
         Dim bIsMediaFile As Boolean
 
-        If Not bPrevention Then
+        If e.Item.IsFolder Then
             Exit Sub
         End If
 
@@ -142,9 +141,7 @@ Partial Public Class frmStart
     ''' </summary>
     Private Sub UpdatePreviewLabel(ByVal ThePath As String)
 
-        Dim bFolderIsValid As Boolean = Directory.Exists(ThePath)
-
-        If bFolderIsValid Then
+        If Directory.Exists(ThePath) Then
             txtBrowsePath.Text = ThePath
             LBLToolDestPath.Text = txtBrowsePath.Text
             ' Preview text is the chosen path, then the looked-up joining text, then the
@@ -157,10 +154,9 @@ Partial Public Class frmStart
 
     Private Sub OnItemAddedSelectFiles(ByVal sender As Object, ByVal e As Jam.Shell.AddItemEventArgs)
 
-        Dim bPrevention As Boolean = Not e.Item.IsFolder
         Dim bIsMediaFile As Boolean
 
-        If Not bPrevention Then
+        If e.Item.IsFolder Then
             Exit Sub
         End If
 

@@ -62,7 +62,7 @@ Partial Public Class frmStart
                 DebugLogger.LogUnhandledException(ex.ToString)
             End Try
 
-            '1. Set defaults
+            ' Set defaults
             Me.cboiDevices.Items.Clear()
             ' Cleared on every pass so a retry does not list the same device twice.
             PodSyncHelper.Devices.Clear()
@@ -102,7 +102,7 @@ Partial Public Class frmStart
 
             SaveSetting(StringLookup.GetString(1812), StringLookup.GetString(27746), StringLookup.GetString(27764), StringLookup.GetString(41324))
 
-            '2. Check if a phone is connected
+            ' Check if a phone is connected
             Try
                 ' Any failure of the phone step, such as a phone with no playlists, leaves it
                 ' unfound and the drive search goes on. The phone is opened read-only,
@@ -154,7 +154,7 @@ Partial Public Class frmStart
                         Dim con As SQLiteConnection = Nothing
                         Try
 
-                            '1. Load and connect Sqlite database
+                            ' Load and connect Sqlite database
                             Dim sqlCmd As String = "SELECT * FROM tempTrackInfo"
                             con = New SQLiteConnection("Data Source=" & databasePath)
                             con.Open()

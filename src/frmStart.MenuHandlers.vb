@@ -54,9 +54,7 @@ Partial Public Class frmStart
         'Add this to set the initial dir
         fDialog.RootFolder = System.Environment.SpecialFolder.Desktop
 
-        Dim result As DialogResult = fDialog.ShowDialog()
-        Dim OKButtonPressed As Boolean = (result = Windows.Forms.DialogResult.OK)
-        If OKButtonPressed Then
+        If fDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
 
             txtBrowsePath.Text = fDialog.SelectedPath
         End If

@@ -135,10 +135,10 @@ Partial Public Class frmStart
 		End Try
 
 		' This is the number of extra DoEvents passes run for playlists over 1000 tracks.
-		Const c As Integer = 3000
+		Const extraPumpPasses As Integer = 3000
 
 40:		Try
-50:			Dim lstPlaylists As Playlist = Nothing
+50:			Dim selectedPlaylist As Playlist = Nothing
 
 60:			Try
 70:				If CStr(cboPlaylists.SelectedItem) = StringTable.StringLookup.GetString(44940) Then
@@ -146,13 +146,13 @@ Partial Public Class frmStart
 80:					For Each playlist As Playlist In CType(PodSyncHelper.CurrentDevice, IPod).Playlists
 
 90:						If playlist.IsMaster = True Then
-100:							lstPlaylists = playlist
+100:							selectedPlaylist = playlist
 110:							Exit For
 120:						End If
 130:					Next
 
 140:				Else
-150:					lstPlaylists = CType(PodSyncHelper.CurrentDevice, IPod).Playlists.GetPlaylistByName(CStr(cboPlaylists.SelectedItem))
+150:					selectedPlaylist = CType(PodSyncHelper.CurrentDevice, IPod).Playlists.GetPlaylistByName(CStr(cboPlaylists.SelectedItem))
 160:				End If
 170:			Catch ex As Exception
 180:				MsgBox(StringTable.StringLookup.GetString(46046))
@@ -162,7 +162,7 @@ Partial Public Class frmStart
 210:			olvSongs.ClearObjects()
 220:			Application.DoEvents()
 230:			Debug.WriteLine(Now.ToString())
-240:			If lstPlaylists.TrackCount > 1000 Then
+240:			If selectedPlaylist.TrackCount > 1000 Then
 250:				SaveSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(4220), StringTable.StringLookup.GetString(4236), CStr(False))
 260:				SetProgress(50)
 270:				Application.DoEvents()
@@ -171,13 +171,13 @@ Partial Public Class frmStart
 300:				Application.DoEvents()
 310:				SetProgress(100)
 320:				Application.DoEvents()
-330:				For i As Int64 = 1 To c
+330:				For i As Int64 = 1 To extraPumpPasses
 					Application.DoEvents()
 				Next i
 
 340:			End If
 
-350:			olvSongs.DataSource = lstPlaylists.BindingTrackList
+350:			olvSongs.DataSource = selectedPlaylist.BindingTrackList
 360:			olvSongs.SecondarySortColumn = TimeColumn()
 370:			olvSongs.Sort(TrackColumn())
 380:			RefreshSongList(olvSongs)
@@ -190,7 +190,7 @@ Partial Public Class frmStart
 440:			Catch ex As Exception
 450:			End Try
 
-460:			sBarSongs2.Text = StringTable.StringLookup.GetString(45914) & lstPlaylists.TrackCount
+460:			sBarSongs2.Text = StringTable.StringLookup.GetString(45914) & selectedPlaylist.TrackCount
 470:		Catch ex As Exception
 			If PodSyncHelper.DebugMode Then
 				' Erl() returns the last numeric line label reached before the error, which is why

@@ -19,7 +19,7 @@ Partial Public Class frmStart
     Private Sub CopyFiles()
         Dim copied As Long
         Dim total As Long
-        Dim frm2 As Form
+        Dim copyForm As Form
 
         ' When MainAC is set, this returns without any message.
         If PodSyncHelper.MainAC Then
@@ -76,9 +76,9 @@ Partial Public Class frmStart
             If PodSyncHelper.DebugMode Then
                 LogUnhandledException(StringTable.StringLookup.GetString(46432))
             End If
-            frm2 = New FrmCopy
-            frm2.StartPosition = FormStartPosition.CenterParent
-            frm2.ShowDialog()
+            copyForm = New FrmCopy
+            copyForm.StartPosition = FormStartPosition.CenterParent
+            copyForm.ShowDialog()
             GetUpdateTimer().Enabled = True
             cmdCopy.Enabled = True
         Catch ex As Exception

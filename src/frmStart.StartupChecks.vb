@@ -4,25 +4,18 @@ Partial Public Class frmStart
     Inherits Form
 
     Private Sub HandleStartup(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim bResult As Boolean
-
         ' Re-entry guard: nothing runs while the app is closing or another startup is busy.
-        bResult = PodTools.PodSyncHelper.g_bAppClosing
-        If bResult = True Then Exit Sub
-        bResult = PodTools.PodSyncHelper.g_bStartupBusy
-        If bResult = True Then Exit Sub
+        If PodTools.PodSyncHelper.g_bAppClosing Then Exit Sub
+        If PodTools.PodSyncHelper.g_bStartupBusy Then Exit Sub
 
         Try
-            bResult = CBool(GetSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(4220), StringTable.StringLookup.GetString(39914), False))
-
-            If bResult = True Then
+            If CBool(GetSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(4220), StringTable.StringLookup.GetString(39914), False)) Then
                 ' The update timer stays off from here until the checks below finish.
                 UpdateTimer.Enabled = False
                 ' The attach/detach dialog opens only when a destination GUID is set and differs
                 ' from the string-table value 40302. Both sides are evaluated because And does not
                 ' short-circuit.
-                bResult = PodTools.PodSyncHelper.g_iTunesPlaylist_DestinationGUID <> "" And PodTools.PodSyncHelper.g_iTunesPlaylist_DestinationGUID <> StringTable.StringLookup.GetString(40302)
-                If bResult = True Then
+                If PodTools.PodSyncHelper.g_iTunesPlaylist_DestinationGUID <> "" And PodTools.PodSyncHelper.g_iTunesPlaylist_DestinationGUID <> StringTable.StringLookup.GetString(40302) Then
                     Dim frmAttach As New frmAttachDetach
                     SetOwnerForm(frmAttach, Me)
                     frmAttach.StartPosition = FormStartPosition.CenterParent
@@ -42,25 +35,20 @@ Partial Public Class frmStart
                 ' Any failure while building the track count, such as no player or no playlists,
                 ' is swallowed so the support checks below still run.
                 Try
-                    bResult = olvSongs.Items.Count > 0
-                    If bResult = True Then
+                    If olvSongs.Items.Count > 0 Then
                         sBarSongs2.Text = CStr(PodTools.PodSyncHelper.LangStrings(42) & StringTable.StringLookup.GetString(24794) & CType(PodTools.PodSyncHelper.CurrentDevice, PodLib.IPod).Playlists(0).TrackCount)
                         olvSongs.SelectedIndex = 0
                     End If
                 Catch ex As Exception
                 End Try
 
-                bResult = IsMobileDeviceSupported()
-                If bResult = True Then
-                Else
-                    bResult = Not IsItunesInstalled() And Not _errorShown
-                    If bResult = True Then
+                If Not IsMobileDeviceSupported() Then
+                    If Not IsItunesInstalled() And Not _errorShown Then
                         ' _errorShown limits this form to at most one of the two problem
                         ' explanations.
                         _errorShown = True
                         SaveSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(4220), StringTable.StringLookup.GetString(39914), False)
-                        bResult = CBool(GetSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(1002), StringTable.StringLookup.GetString(39936), True))
-                        If bResult = True Then
+                        If CBool(GetSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(1002), StringTable.StringLookup.GetString(39936), True)) Then
                             Dim msgInfo As New MyMsgBox
                             msgInfo.StartPosition = FormStartPosition.CenterParent
                             msgInfo.lblInfo.Text = CStr(PodTools.PodSyncHelper.LangStrings(253))
@@ -68,25 +56,21 @@ Partial Public Class frmStart
                             ' True makes the notice below show again.
                             PodTools.PodSyncHelper.DoNotShowAgain = False
                             msgInfo.ShowDialog()
-                            bResult = PodTools.PodSyncHelper.DoNotShowAgain
-                            If bResult = True Then SaveSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(1002), StringTable.StringLookup.GetString(39936), False)
+                            If PodTools.PodSyncHelper.DoNotShowAgain Then SaveSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(1002), StringTable.StringLookup.GetString(39936), False)
                         End If
                     Else
                         ' Reached only when the media player is installed. Device support is
                         ' already known to be false here, so in effect only _errorShown decides.
-                        bResult = Not IsMobileDeviceSupported() And Not _errorShown
-                        If bResult = True Then
+                        If Not IsMobileDeviceSupported() And Not _errorShown Then
                             _errorShown = True
                             SaveSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(4220), StringTable.StringLookup.GetString(39914), False)
-                            bResult = CBool(GetSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(1002), StringTable.StringLookup.GetString(47336), True))
-                            If bResult = True Then
+                            If CBool(GetSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(1002), StringTable.StringLookup.GetString(47336), True)) Then
                                 Dim msgDevice As New MyMsgBox
                                 msgDevice.StartPosition = FormStartPosition.CenterParent
                                 msgDevice.lblInfo.Text = CStr(PodTools.PodSyncHelper.LangStrings(254))
                                 PodTools.PodSyncHelper.DoNotShowAgain = False
                                 msgDevice.ShowDialog()
-                                bResult = PodTools.PodSyncHelper.DoNotShowAgain
-                                If bResult = True Then SaveSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(1002), StringTable.StringLookup.GetString(47336), False)
+                                If PodTools.PodSyncHelper.DoNotShowAgain Then SaveSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(1002), StringTable.StringLookup.GetString(47336), False)
                             End If
                         End If
                     End If
@@ -112,30 +96,16 @@ Partial Public Class frmStart
     ''' when none exist.
     ''' </summary>
     Private Function IsItunesInstalled() As Boolean
-        Dim bFound As Boolean
-
-        bFound = File.Exists(Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles) & StringTable.StringLookup.GetString(47412))
-        If bFound = True Then Return True
-
-        bFound = File.Exists(Environment.GetFolderPath(Environment.SpecialFolder.Programs) & StringTable.StringLookup.GetString(47412))
-        If bFound = True Then Return True
-
-        bFound = File.Exists(StringTable.StringLookup.GetString(47452))
-        If bFound = True Then Return True
-
-        bFound = File.Exists(StringTable.StringLookup.GetString(47524))
-        If bFound = True Then Return True
+        If File.Exists(Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles) & StringTable.StringLookup.GetString(47412)) Then Return True
+        If File.Exists(Environment.GetFolderPath(Environment.SpecialFolder.Programs) & StringTable.StringLookup.GetString(47412)) Then Return True
+        If File.Exists(StringTable.StringLookup.GetString(47452)) Then Return True
+        If File.Exists(StringTable.StringLookup.GetString(47524)) Then Return True
 
         Return False
     End Function
 
     Private Function IsMobileDeviceSupported() As Boolean
-        Dim bSupported As Boolean
-
-        bSupported = PodLib.PodLib.MobileDeviceDLLSupported()
-        If bSupported = False Then Return False
-
-        Return True
+        Return PodLib.PodLib.MobileDeviceDLLSupported()
 
     End Function
 

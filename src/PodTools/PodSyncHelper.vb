@@ -383,7 +383,7 @@ Private Function SendMessage(ByVal WindowHandle As IntPtr, ByVal Message As Inte
     ''' replaced only from the fourth character on, so the first three stay as they are. Returns
     ''' Nothing if any step throws.
     ''' </summary>
-    Public Function ShortenedString(ByVal strString As Object, Optional ByVal FromFileName As Boolean = False, Optional ByVal FromURL As Boolean = False) As String
+    Public Function CleanFileName(ByVal strString As Object, Optional ByVal FromFileName As Boolean = False, Optional ByVal FromURL As Boolean = False) As String
         Dim strTempString As String
         Dim i As Integer
         Dim X As Integer
@@ -443,7 +443,7 @@ Private Function SendMessage(ByVal WindowHandle As IntPtr, ByVal Message As Inte
         Return NewTempFileName()
     End Function
 
-    Public Sub FiFilter(ByVal strFileName As Object, ByVal IsPath As Boolean)
+    Public Sub FilterFileName(ByVal strFileName As Object, ByVal IsPath As Boolean)
         Dim i As Long
         Dim strTempChar As String
 
