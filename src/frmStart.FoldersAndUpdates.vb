@@ -202,12 +202,12 @@ Partial Public Class frmStart
     ''' </summary>
     Private Sub CheckForUpdates(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
-        RefreshTimer().Enabled = False
+        RefreshTimer.Enabled = False
         mnuCheckForUpdate.Enabled = False
 
         ' All three conditions must hold, or nothing is requested and the menu item is simply
         ' re-enabled. And evaluates every condition, so none of them is skipped.
-        If Len(PodTools.PodSyncHelper.UpdateCheckKey) > 0 And _isClosing And PodTools.PodSyncHelper.AutoCheckForUpdates Then
+        If Len(PodTools.PodSyncHelper.UpdateCheckKey) > 0 And _libraryLoaded And PodTools.PodSyncHelper.AutoCheckForUpdates Then
 
             Try
 

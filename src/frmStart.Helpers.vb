@@ -34,12 +34,12 @@ Partial Public Class frmStart
     End Sub
 
     ''' <summary>
-    ''' Checks the language item whose Tag is the current style and unchecks the others.
+    ''' Checks the language item whose Tag is the current language and unchecks the others.
     ''' </summary>
-    Private Sub UpdateStyleMenu()
+    Private Sub UpdateLanguageMenu()
         For Each item As ToolStripItem In mnuLanguageMenu.DropDownItems
             If TypeOf item Is ToolStripMenuItem Then
-                CType(item, ToolStripMenuItem).Checked = Object.Equals(item.Tag, PodSyncHelper.CurrentStyle)
+                CType(item, ToolStripMenuItem).Checked = Object.Equals(item.Tag, PodSyncHelper.CurrentLanguage)
             End If
         Next
     End Sub

@@ -72,8 +72,8 @@ Partial Public Class frmStart
     ''' The interval is set before enabling, so the first tick comes 500 ms later.
     ''' </summary>
     Private Sub EnableAfterDelay(ByVal sender As Object, ByVal e As System.EventArgs)
-        RefreshTimer().Interval = 500
-        RefreshTimer().Enabled = True
+        RefreshTimer.Interval = 500
+        RefreshTimer.Enabled = True
     End Sub
 
     Private Sub HandleNoOpEvent(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -110,15 +110,15 @@ Partial Public Class frmStart
     End Sub
 
     ''' <summary>
-    ''' Every language handler follows the same order: set the language, record it as CurrentStyle,
-    ''' call UpdateStyleMenu, save it, then repaint. All four calls must use the same lookup, or the
+    ''' Every language handler follows the same order: set the language, record it as CurrentLanguage,
+    ''' call UpdateLanguageMenu, save it, then repaint. All four calls must use the same lookup, or the
     ''' set, recorded and saved languages will disagree. Every handler saves under the same three
     ''' keys, so the last choice replaces any earlier one.
     ''' </summary>
     Private Sub OnEnglishClick(ByVal sender As Object, ByVal e As System.EventArgs)
         SetLanguage(StringTable.StringLookup.GetString(2980))
-        PodTools.PodSyncHelper.CurrentStyle = StringTable.StringLookup.GetString(2980)
-        UpdateStyleMenu()
+        PodTools.PodSyncHelper.CurrentLanguage = StringTable.StringLookup.GetString(2980)
+        UpdateLanguageMenu()
         SaveSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(26588), StringTable.StringLookup.GetString(1022), StringTable.StringLookup.GetString(2980))
         ' Refresh repaints at once, so the new language is visible without waiting for the next
         ' paint.
@@ -127,16 +127,16 @@ Partial Public Class frmStart
 
     Private Sub OnGermanClick(ByVal sender As Object, ByVal e As System.EventArgs)
         SetLanguage(StringTable.StringLookup.GetString(3224))
-        PodTools.PodSyncHelper.CurrentStyle = StringTable.StringLookup.GetString(3224)
-        UpdateStyleMenu()
+        PodTools.PodSyncHelper.CurrentLanguage = StringTable.StringLookup.GetString(3224)
+        UpdateLanguageMenu()
         SaveSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(26588), StringTable.StringLookup.GetString(1022), StringTable.StringLookup.GetString(3224))
         Me.Refresh()
     End Sub
 
     Private Sub OnSpanishClick(ByVal sender As Object, ByVal e As System.EventArgs)
         SetLanguage(StringTable.StringLookup.GetString(2804))
-        PodTools.PodSyncHelper.CurrentStyle = StringTable.StringLookup.GetString(2804)
-        UpdateStyleMenu()
+        PodTools.PodSyncHelper.CurrentLanguage = StringTable.StringLookup.GetString(2804)
+        UpdateLanguageMenu()
         SaveSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(26588), StringTable.StringLookup.GetString(1022), StringTable.StringLookup.GetString(2804))
         Me.Refresh()
     End Sub
@@ -152,60 +152,60 @@ Partial Public Class frmStart
     End Sub
 
     Private Sub SelectEnglishLanguage(ByVal sender As Object, ByVal e As System.EventArgs)
-        ' This applies the same style value as OnEnglishClick.
+        ' This applies the same language as OnEnglishClick.
         SetLanguage(StringTable.StringLookup.GetString(2980))
-        PodTools.PodSyncHelper.CurrentStyle = StringTable.StringLookup.GetString(2980)
-        UpdateStyleMenu()
+        PodTools.PodSyncHelper.CurrentLanguage = StringTable.StringLookup.GetString(2980)
+        UpdateLanguageMenu()
         SaveSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(26588), StringTable.StringLookup.GetString(1022), StringTable.StringLookup.GetString(2980))
         Me.Refresh()
     End Sub
 
     Private Sub SelectSpanishLanguage(ByVal sender As Object, ByVal e As System.EventArgs)
-        ' This applies the same style value as OnSpanishClick.
+        ' This applies the same language as OnSpanishClick.
         SetLanguage(StringTable.StringLookup.GetString(2804))
-        PodTools.PodSyncHelper.CurrentStyle = StringTable.StringLookup.GetString(2804)
-        UpdateStyleMenu()
+        PodTools.PodSyncHelper.CurrentLanguage = StringTable.StringLookup.GetString(2804)
+        UpdateLanguageMenu()
         SaveSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(26588), StringTable.StringLookup.GetString(1022), StringTable.StringLookup.GetString(2804))
         Me.Refresh()
     End Sub
 
     Private Sub SelectGermanLanguage(ByVal sender As Object, ByVal e As System.EventArgs)
-        ' This applies the same style value as OnGermanClick.
+        ' This applies the same language as OnGermanClick.
         SetLanguage(StringTable.StringLookup.GetString(3224))
-        PodTools.PodSyncHelper.CurrentStyle = StringTable.StringLookup.GetString(3224)
-        UpdateStyleMenu()
+        PodTools.PodSyncHelper.CurrentLanguage = StringTable.StringLookup.GetString(3224)
+        UpdateLanguageMenu()
         SaveSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(26588), StringTable.StringLookup.GetString(1022), StringTable.StringLookup.GetString(3224))
         Me.Refresh()
     End Sub
 
     Private Sub OnFrenchClick(ByVal sender As Object, ByVal e As System.EventArgs)
         SetLanguage(StringTable.StringLookup.GetString(1138))
-        PodTools.PodSyncHelper.CurrentStyle = StringTable.StringLookup.GetString(1138)
-        UpdateStyleMenu()
+        PodTools.PodSyncHelper.CurrentLanguage = StringTable.StringLookup.GetString(1138)
+        UpdateLanguageMenu()
         SaveSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(26588), StringTable.StringLookup.GetString(1022), StringTable.StringLookup.GetString(1138))
         Me.Refresh()
     End Sub
 
     Private Sub OnRussianClick(ByVal sender As Object, ByVal e As System.EventArgs)
         SetLanguage(StringTable.StringLookup.GetString(1042))
-        PodTools.PodSyncHelper.CurrentStyle = StringTable.StringLookup.GetString(1042)
-        UpdateStyleMenu()
+        PodTools.PodSyncHelper.CurrentLanguage = StringTable.StringLookup.GetString(1042)
+        UpdateLanguageMenu()
         SaveSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(26588), StringTable.StringLookup.GetString(1022), StringTable.StringLookup.GetString(1042))
         Me.Refresh()
     End Sub
 
     Private Sub OnChineseClick(ByVal sender As Object, ByVal e As System.EventArgs)
         SetLanguage(StringTable.StringLookup.GetString(1194))
-        PodTools.PodSyncHelper.CurrentStyle = StringTable.StringLookup.GetString(1194)
-        UpdateStyleMenu()
+        PodTools.PodSyncHelper.CurrentLanguage = StringTable.StringLookup.GetString(1194)
+        UpdateLanguageMenu()
         SaveSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(26588), StringTable.StringLookup.GetString(1022), StringTable.StringLookup.GetString(1194))
         Me.Refresh()
     End Sub
 
     Private Sub OnJapaneseClick(ByVal sender As Object, ByVal e As System.EventArgs)
         SetLanguage(StringTable.StringLookup.GetString(1060))
-        PodTools.PodSyncHelper.CurrentStyle = StringTable.StringLookup.GetString(1060)
-        UpdateStyleMenu()
+        PodTools.PodSyncHelper.CurrentLanguage = StringTable.StringLookup.GetString(1060)
+        UpdateLanguageMenu()
         SaveSetting(StringTable.StringLookup.GetString(988), StringTable.StringLookup.GetString(26588), StringTable.StringLookup.GetString(1022), StringTable.StringLookup.GetString(1060))
         Me.Refresh()
     End Sub
@@ -226,8 +226,8 @@ Partial Public Class frmStart
     End Sub
 
     Private Sub ReenableAfterDelay(ByVal sender As Object, ByVal e As System.EventArgs)
-        RefreshTimer().Interval = 500
-        RefreshTimer().Enabled = True
+        RefreshTimer.Interval = 500
+        RefreshTimer.Enabled = True
     End Sub
 
     Private Sub OpenSecondLink(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -241,8 +241,8 @@ Partial Public Class frmStart
     Private Sub ShowAboutAndToggle(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim frmA As frmAbout
 
-        ' TmrWeb is turned off before the dialog opens and is not turned back on here.
-        TmrWeb.Enabled = False
+        ' tmrWeb is turned off before the dialog opens and is not turned back on here.
+        tmrWeb.Enabled = False
         frmA = New frmAbout
         frmA.StartPosition = FormStartPosition.CenterParent
         frmA.ShowDialog(Me)

@@ -575,9 +575,9 @@ Partial Public Class frmStart
             End If
 
             'User is able to sort playlist now
-            Me.olvSongs.SecondarySortColumn = Me.TimeColumn()
+            Me.olvSongs.SecondarySortColumn = Me.TimeColumn
             ' The time column set just above orders rows that tie on the track column.
-            Me.olvSongs.Sort(Me.TrackColumn())
+            Me.olvSongs.Sort(Me.TrackColumn)
             Me.olvSongs.EndUpdate()
 
         Catch ex As Exception
@@ -685,8 +685,8 @@ Partial Public Class frmStart
         PodSyncHelper.IsLoading = False
         Me._isBusy = False
 
-        If Not Me._isClosing Then
-            Me._isClosing = True
+        If Not Me._libraryLoaded Then
+            Me._libraryLoaded = True
         End If
 
         Me._isBusy = False

@@ -178,8 +178,8 @@ Partial Public Class frmStart
 340:			End If
 
 350:			olvSongs.DataSource = selectedPlaylist.BindingTrackList
-360:			olvSongs.SecondarySortColumn = TimeColumn()
-370:			olvSongs.Sort(TrackColumn())
+360:			olvSongs.SecondarySortColumn = TimeColumn
+370:			olvSongs.Sort(TrackColumn)
 380:			RefreshSongList(olvSongs)
 390:			Debug.WriteLine(Now.ToString())
 

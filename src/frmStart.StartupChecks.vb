@@ -84,9 +84,9 @@ Partial Public Class frmStart
 
         ' The web timer is started only on the first call. That happens even if the user declined
         ' or a step threw.
-        If Not _isDirty Then
-            _isDirty = True
-            TmrWeb.Enabled = True
+        If Not _webTimerStarted Then
+            _webTimerStarted = True
+            tmrWeb.Enabled = True
         End If
 
     End Sub

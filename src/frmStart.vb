@@ -5,12 +5,12 @@ Partial Public Class frmStart
     Inherits System.Windows.Forms.Form
 
     Private _components As System.ComponentModel.IContainer
-    Private _isDirty As Boolean = False
+    Private _webTimerStarted As Boolean = False
     Private _isBusy As Boolean = False
     Private _caption As String = ""
     Private _footerText As String = ""
     Private _errorShown As Boolean = False
-    Private _isClosing As Boolean = False
+    Private _libraryLoaded As Boolean = False
 
 
     Public Sub New()

@@ -244,7 +244,7 @@ Public Class JobTests
         Dim frm = Main()
         Dim table = PodSyncHelper.LangStrings
         frm.mnuGerman2.PerformClick()
-        Assert.Equal(G(3224), PodSyncHelper.CurrentStyle)
+        Assert.Equal(G(3224), PodSyncHelper.CurrentLanguage)
         Assert.Equal(G(3224), GetSetting(G(988), G(26588), G(1022)))
         Assert.Equal({frm.mnuGerman2}, frm.mnuLanguageMenu.DropDownItems.OfType(Of ToolStripMenuItem)().Where(Function(i) i.Checked))
         Assert.Same(table, PodSyncHelper.LangStrings)

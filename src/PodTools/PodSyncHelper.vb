@@ -65,7 +65,7 @@ Module PodSyncHelper
     Public Curlang As String = ""
     Public LanguageSetting As String = ""
     Public LanguageCode As String = ""
-    Public CurrentStyle As String = ""
+    Public CurrentLanguage As String = ""
     ''' <summary>
     ''' The player the program works with; Nothing until one is loaded.
     ''' </summary>
