@@ -238,9 +238,7 @@ Partial Public Class frmStart
 
                 ' Only a strictly larger remote number counts as newer. Equal numbers take the
                 ' Else branch.
-                Dim bOlderLocalApplicationVersion As Boolean = CInt(RecentlyUpdatedVersion) > CInt(OlderVersion)
-
-                If bOlderLocalApplicationVersion Then
+                If CInt(RecentlyUpdatedVersion) > CInt(OlderVersion) Then
 
                     sBarStatus2.Text = StringLookup.GetString(47996)
                     Application.DoEvents()
@@ -249,9 +247,7 @@ Partial Public Class frmStart
                     ' information box only.
                     If PodTools.PodSyncHelper.IsUpdateEntitled Then
 
-                        Dim bIsPerformUpdate As Boolean = MsgBox(StringLookup.GetString(48042), MsgBoxStyle.YesNo, StringLookup.GetString(48228)) = MsgBoxResult.Yes
-
-                        If bIsPerformUpdate Then
+                        If MsgBox(StringLookup.GetString(48042), MsgBoxStyle.YesNo, StringLookup.GetString(48228)) = MsgBoxResult.Yes Then
                             Process.Start(StringLookup.GetString(48254))
                         End If
 

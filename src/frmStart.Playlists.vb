@@ -40,7 +40,7 @@ Partial Public Class frmStart
 
 		Dim fs As FileStream = Nothing
 		Try
-			Dim iTunesDb As String = CStr(Get_IPod_FullPath(drive))
+			Dim iTunesDb As String = Get_IPod_FullPath(drive)
 
 			fs = New FileStream(iTunesDb & StringTable.StringLookup.GetString(45754), FileMode.Open, FileAccess.ReadWrite)
 

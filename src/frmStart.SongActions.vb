@@ -106,7 +106,7 @@ Partial Public Class frmStart
 
     Private Sub txtSearch_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         ' A matchKind of 0 selects the Contains filter.
-        TimedFilter(olvSongs, CStr(txtSearch.Text), 0)
+        TimedFilter(olvSongs, txtSearch.Text, 0)
         olvSongs.Refresh()
     End Sub
 
