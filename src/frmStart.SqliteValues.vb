@@ -10,7 +10,7 @@ Partial Public Class frmStart
     ''' <summary>
     ''' Returns -1 for a missing column; GetColumnValue turns -1 into Nothing.
     ''' </summary>
-    Private Function getColumnOrdinal(ByVal reader As SQLiteDataReader, ByVal columnName As String) As Integer
+    Private Function GetColumnOrdinal(ByVal reader As SQLiteDataReader, ByVal columnName As String) As Integer
         Dim ordinal As Integer = -1
 
         Try
@@ -232,10 +232,10 @@ Partial Public Class frmStart
 
             Try
 
-                Dim x2 As DateTime = New DateTime(2001, 1, 1, 0, 0, 0)
+                Dim epoch As DateTime = New DateTime(2001, 1, 1, 0, 0, 0)
                 ' The value is seconds since 2001-01-01 UTC, returned as local time; 86400 gives
                 ' 2001-01-02 00:00 UTC.
-                converted = DateTime.SpecifyKind(x2.AddSeconds(CDbl(value)), DateTimeKind.Utc)
+                converted = DateTime.SpecifyKind(epoch.AddSeconds(CDbl(value)), DateTimeKind.Utc)
                 result = converted.ToLocalTime
 
             Catch ex As Exception
@@ -254,7 +254,7 @@ Partial Public Class frmStart
         If value IsNot Nothing AndAlso
             value IsNot DBNull.Value Then
 
-            result = unixToWinDateTime(value.ToString)
+            result = UnixToWinDateTime(value.ToString)
         Else
 
             ' Null gives year 1, not the 1970 epoch.
@@ -263,7 +263,7 @@ Partial Public Class frmStart
         Return result
     End Function
 
-    Friend Shared Function unixToWinDateTime(ByVal value As Object) As DateTime
+    Friend Shared Function UnixToWinDateTime(ByVal value As Object) As DateTime
         Dim result As DateTime
         Dim converted As DateTime
 
@@ -275,10 +275,10 @@ Partial Public Class frmStart
         Else
 
             Try
-                Dim x2 As DateTime = New DateTime(1970, 1, 1, 0, 0, 0)
+                Dim epoch As DateTime = New DateTime(1970, 1, 1, 0, 0, 0)
                 ' Seconds since 1970-01-01 UTC; 1000000000 gives 2001-09-09 01:46:40 UTC before
                 ' conversion to local time.
-                converted = DateTime.SpecifyKind(x2.AddSeconds(CDbl(value)), DateTimeKind.Utc)
+                converted = DateTime.SpecifyKind(epoch.AddSeconds(CDbl(value)), DateTimeKind.Utc)
                 result = converted.ToLocalTime
 
             Catch ex As Exception

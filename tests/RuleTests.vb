@@ -26,8 +26,8 @@ Public Class RuleTests
         Assert.Equal(New DateTime(2001, 1, 2, 0, 0, 0, DateTimeKind.Utc).ToLocalTime(), iDump.frmStart.GetCocoaDateTime(86400))
         Assert.Equal(New DateTime(2001, 1, 1), iDump.frmStart.GetCocoaDateTime(Nothing))
         Assert.Equal(New DateTime(2001, 1, 1), iDump.frmStart.GetCocoaDateTime("bad"))
-        Assert.Equal(New DateTime(2001, 9, 9, 1, 46, 40, DateTimeKind.Utc).ToLocalTime(), iDump.frmStart.unixToWinDateTime(1000000000))
-        Assert.Equal(New DateTime(1970, 1, 1), iDump.frmStart.unixToWinDateTime(DBNull.Value))
+        Assert.Equal(New DateTime(2001, 9, 9, 1, 46, 40, DateTimeKind.Utc).ToLocalTime(), iDump.frmStart.UnixToWinDateTime(1000000000))
+        Assert.Equal(New DateTime(1970, 1, 1), iDump.frmStart.UnixToWinDateTime(DBNull.Value))
         Assert.Equal({0, 0, "a"}, {iDump.frmStart.NormalizeValue(DBNull.Value), iDump.frmStart.NormalizeValue(Nothing), iDump.frmStart.NormalizeValue("a")})
     End Sub
 

@@ -148,7 +148,7 @@ Namespace Global.PlaybackSync
                 Me.writer.WriteLine(String.Format(StringLookup.GetString(49590), track.DateLastPlayed.TimeStamp))
                 Me.writer.WriteLine(StringLookup.GetString(49080))
 
-                Me.flag = True
+                Me.trackWritten = True
 
                 ' The key is stored with the id just written above, so later lookups return the id
                 ' that appears in the log.
@@ -207,7 +207,7 @@ Namespace Global.PlaybackSync
 
         Private writer As StreamWriter
 
-        Private flag As Boolean
+        Private trackWritten As Boolean
 
         Private logPath As String
 
