@@ -13,7 +13,7 @@ Public Class RuleTests
     <InlineData("a[24722]b[155958]c", False, False, "a[462]b[462]c")>
     <InlineData("a[24722]b[462]c", False, True, "abc")>
     <InlineData("a[155950]b", False, False, "a[24794]b")>
-    Public Sub ShortenedStringReplacesTheHiddenTexts(ByVal text As String, ByVal fromFileName As Boolean, ByVal fromUrl As Boolean, ByVal expected As String)
+    Public Sub CleanFileNameReplacesTheHiddenTexts(ByVal text As String, ByVal fromFileName As Boolean, ByVal fromUrl As Boolean, ByVal expected As String)
         ' In file-name mode one character at a time is compared with the hidden text, which a marker never equals.
         Assert.Equal(expected, PodSyncHelper.CleanFileName(text, fromFileName, fromUrl))
     End Sub
