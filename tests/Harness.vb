@@ -46,11 +46,11 @@ Public Module Harness
         Loop
     End Sub
 
-    ''' <summary>Pumps (or only sleeps) until the condition holds or the time is up; returns the condition.</summary>
-    Public Function WaitFor(ByVal cond As Func(Of Boolean), Optional ByVal ms As Integer = 20000, Optional ByVal pumping As Boolean = True) As Boolean
+    ''' <summary>Pumps until the condition holds or the time is up; returns the condition.</summary>
+    Public Function WaitFor(ByVal cond As Func(Of Boolean), Optional ByVal ms As Integer = 20000) As Boolean
         Dim sw = Stopwatch.StartNew()
         Do Until cond() OrElse sw.ElapsedMilliseconds > ms
-            If pumping Then Pump(20) Else Threading.Thread.Sleep(20)
+            Pump(20)
         Loop
         Return cond()
     End Function

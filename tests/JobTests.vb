@@ -341,13 +341,13 @@ Public Class JobTests
         Try
             LoadPlayer(frm, MakePlayer("Big", 1001, ("Many", 1001)))
             Dim seen As String = Nothing
-            ' The window runs on the worker's thread; this thread only watches.
+            ' The window runs on the worker's thread; this thread pumps meanwhile, as the program's own message loop does.
             frm.cboPlaylists.SelectedIndex = 1
             Assert.True(WaitFor(Function()
                                     Dim w = Application.OpenForms.OfType(Of iDump.frmBuildList)().FirstOrDefault()
                                     If w IsNot Nothing Then seen = w.Text
                                     Return seen IsNot Nothing AndAlso w Is Nothing
-                                End Function, 60000, False))
+                                End Function, 60000))
             Assert.Equal(L(160), seen)
             Assert.Equal("True", GetSetting(G(988), G(4220), G(4236)))
             Assert.Equal(1001, frm.olvSongs.Items.Count)
